@@ -1,0 +1,53 @@
+Partial Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Text14 As System.Windows.Forms.TextBox
+    Friend WithEvents Text10 As System.Windows.Forms.TextBox
+    Friend WithEvents Text12 As System.Windows.Forms.TextBox
+    Friend WithEvents Text15 As System.Windows.Forms.TextBox
+    Friend WithEvents Text11 As System.Windows.Forms.TextBox
+    Friend WithEvents Text13 As System.Windows.Forms.TextBox
+    Friend WithEvents Text1 As System.Windows.Forms.TextBox
+    Friend WithEvents CheckBox151 As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBox151 As System.Windows.Forms.GroupBox
+    Friend WithEvents TabControl1 As WindowsApplication1.TabControl
+    Friend WithEvents SaveAsDefaultToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Picture1 As System.Windows.Forms.PictureBox
+    Friend WithEvents Text16 As System.Windows.Forms.TextBox
+    Friend WithEvents Text4 As System.Windows.Forms.TextBox
+    Friend WithEvents Text3 As System.Windows.Forms.TextBox
+    Friend WithEvents Text2 As System.Windows.Forms.TextBox
+    Friend WithEvents Text5 As System.Windows.Forms.TextBox
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Panel9 As System.Windows.Forms.Panel
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents Combo91 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents Combo92 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Public WithEvents TextBox1026 As System.Windows.Forms.TextBox
+    Friend WithEvents Label160 As System.Windows.Forms.Label
+    Public WithEvents TextBox1024 As System.Windows.Forms.TextBox
+    Friend WithEvents Label157 As System.Windows.Forms.Label
+    Public WithEvents TextBox1022 As System.Windows.Forms.TextBox
+    Friend WithEvents Label68 As System.Windows.Forms.Label
+    Public WithEvents TextBox1017 As System.Windows.Forms.TextBox
+    Friend WithEvents Label150 As System.Windows.Forms.Label
+    Public WithEvents TextBox1015 As System.Windows.Forms.TextBox
+    Friend WithEvents Label147 As System.Windows.Forms.Label
+    Public WithEvents TextBox1013 As System.Windows.Forms.TextBox
+    Friend WithEvents Label69 As System.Windows.Forms.Label
+    Friend WithEvents tb96 As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents tb95 As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents tb93 As System.Windows.Forms.TextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents tb92 As System.Windows.Forms.TextBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+End Class
