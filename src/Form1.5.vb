@@ -431,12 +431,12 @@ Partial Public Class Form1
         End If
         Output.NewLine(2)
         'THE MAIN OUTPUT TABLE GOES HERE
-        WaitForm2.Show()
-        WaitForm2.Refresh()
+        WaitForm.Show()
+        WaitForm.Refresh()
         CompAbort = False
         TestingIteration_2()
         If CompAbort Then
-            WaitForm2.Close()
+            WaitForm.Close()
             Exit Sub
         End If
 
@@ -562,10 +562,10 @@ Partial Public Class Form1
         Call Check_Strength()
 
 22:     If i = 1 Then
-            WaitForm2.Close()
+            WaitForm.Close()
         Else
             ' The output window opens over the main form's top-left corner.
-            WaitForm2.Close()
+            WaitForm.Close()
             Output.StartPosition = FormStartPosition.Manual
             Output.Left = Me.Left
             Output.Top = Me.Top
@@ -575,7 +575,7 @@ Partial Public Class Form1
 
 30:     i = 1
         ' An error can leave a partly written report, which is not shown.
-        WaitForm2.Close()
+        WaitForm.Close()
         MsgBox("CHECK INPUT!!")
         Exit Sub
     End Sub

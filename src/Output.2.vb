@@ -189,7 +189,7 @@ Partial Public Class Output
         simp_pics(simp_disppagenumber - 1) = New Bitmap(PictureBox1.Width, PictureBox1.Height) 'Create Bitmap Object Of New Page
         simp_g(simp_disppagenumber - 1) = Graphics.FromImage(simp_pics(simp_disppagenumber - 1)) 'Create Graphics Object For Bitmap Object Of Page
         simp_g(simp_disppagenumber - 1).SmoothingMode = Drawing2D.SmoothingMode.HighQuality
-        simp_g(simp_disppagenumber - 1).TextRenderingHint = Text.TextRenderingHint.ClearTypeGridFit
+        simp_g(simp_disppagenumber - 1).TextRenderingHint = System.Drawing.Text.TextRenderingHint.ClearTypeGridFit
         simp_g(simp_disppagenumber - 1).CompositingQuality = Drawing2D.CompositingQuality.HighQuality
         simp_g(simp_disppagenumber - 1).InterpolationMode = Drawing2D.InterpolationMode.High
         ' Fills 816 x 1056 pixels (24 * 34 by 24 * 44) from the origin, whatever the bitmap size.
@@ -239,7 +239,7 @@ Partial Public Class Output
         pics(disppagenumber - 1) = New Bitmap(PictureBox1.Width, PictureBox1.Height) 'Create Bitmap Object Of New Page
         g(disppagenumber - 1) = Graphics.FromImage(pics(disppagenumber - 1)) 'Create Graphics Object For Bitmap Object Of Page
         g(disppagenumber - 1).SmoothingMode = Drawing2D.SmoothingMode.HighQuality
-        g(disppagenumber - 1).TextRenderingHint = Text.TextRenderingHint.ClearTypeGridFit
+        g(disppagenumber - 1).TextRenderingHint = System.Drawing.Text.TextRenderingHint.ClearTypeGridFit
         g(disppagenumber - 1).CompositingQuality = Drawing2D.CompositingQuality.HighQuality
         g(disppagenumber - 1).InterpolationMode = Drawing2D.InterpolationMode.High
         g(disppagenumber - 1).FillRectangle(Brushes.White, 0, 0, 24 * 34, 24 * 44)
