@@ -2,7 +2,7 @@ Imports System.IO
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Public Sub OpenToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Sub OpenToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles OpenToolStripMenuItem.Click
         On Error Resume Next
 
         Dim i As Integer
@@ -86,7 +86,7 @@ Partial Public Class Form1
         initial_image()
     End Sub
 
-    Public Sub SaveAsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Sub SaveAsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SaveAsToolStripMenuItem.Click
         TabControl1.SelectedIndex = 0
         On Error Resume Next
 
@@ -105,7 +105,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Public Sub SaveToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Sub SaveToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SaveToolStripMenuItem.Click
         Dim x As Integer
         x = 0
         ' The default-input file is never the target of a plain Save; the user is sent to the
@@ -147,7 +147,7 @@ Partial Public Class Form1
         FileSavedAsDefault.Show()
     End Sub
 
-    Private Sub ExitToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ExitToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click
         ' A nonzero indexchange means unsaved edits, so Form5 is shown instead of closing.
         If indexchange > 0 Then
             Form5.Show()
@@ -222,7 +222,7 @@ Partial Public Class Form1
         Form6.Show()
     End Sub
 
-    Private Sub Combo1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Combo1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Combo1.SelectedIndexChanged
         Dim screenDPIx As Single
         Dim x As Integer
 
@@ -404,7 +404,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub Text8_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Text8_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text8.TextChanged
         Dim total, x As Integer
 
         If Val(Text8.Text) <> 0 Then

@@ -4,7 +4,7 @@ Imports System.Drawing.Drawing2D
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Sub Text9_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Text9_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text9.TextChanged
 
 
         ' An empty, zero or non-numeric entry skips validation, which also keeps the divisions
@@ -118,7 +118,7 @@ hsk28:
         End If
     End Sub
 
-    Private Sub ComboBox51_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox51_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox51.SelectedIndexChanged
         If Val(Text8.Text) > 0 And Val(Text9.Text) > 0 Then
             If ComboBox51.Text = "Perimeter" And Val(Text8.Text) > 2 And Val(Text9.Text) > 2 Then
                 ' The perimeter count is the full grid minus its interior. For 4 by 5, that is 20
@@ -138,7 +138,7 @@ hsk28:
         Call initial_image()
     End Sub
 
-    Private Sub Combo2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Combo2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Combo2.SelectedIndexChanged
         Call Anchor_Strength()
     End Sub
     Public Sub Anchor_Strength()

@@ -9,7 +9,7 @@ Partial Public Class Form1
     ''' writes the report header, then runs the tension and shear checks. Every rejection exits
     ''' before the wait form or the output window is shown.
     ''' </summary>
-    Private Sub RunToolStripMenuItem_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RunToolStripMenuItem_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RunToolStripMenuItem.Click
         Dim i As Integer
         ' The page counters and cursor positions below are reset for a new report, so a run is
         ' refused while the previous report window still exists.

@@ -200,7 +200,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub Panel5_Paint(sender As Object, e As PaintEventArgs)
+    Private Sub Panel5_Paint(sender As Object, e As PaintEventArgs) Handles Panel5.Paint
         Dim g As Graphics = e.Graphics
         Dim drawFontBold As New Font("Microsoft Sans Serif", 10, FontStyle.Bold)
         Dim drawFontBoldSmall As New Font("Microsoft Sans Serif", 8, FontStyle.Bold)

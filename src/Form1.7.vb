@@ -7,7 +7,7 @@ Partial Public Class Form1
 
 #Region "Paint drawings"
 
-    Private Sub Panel16_Paint(sender As Object, e As PaintEventArgs)
+    Private Sub Panel16_Paint(sender As Object, e As PaintEventArgs) Handles Panel16.Paint
         Dim G As Graphics = e.Graphics
 
         Dim myFont3 As New Font("Microsoft Sans Sarif", 10, FontStyle.Bold)
@@ -65,7 +65,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub Panel3_Paint(sender As Object, e As PaintEventArgs)
+    Private Sub Panel3_Paint(sender As Object, e As PaintEventArgs) Handles Panel3.Paint
         Dim G As Graphics = e.Graphics
 
         Dim myFont3 As New Font("Microsoft Sans Sarif", 10, FontStyle.Bold)

@@ -149,7 +149,7 @@ Partial Public Class Form1
 
 
     End Sub
-    Private Sub Text_Validating2(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Text_Validating2(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox151.Validating, TextBox152.Validating, TextBox153.Validating, TextBox154.Validating, TextBox155.Validating, TextBox156.Validating
         If ((Val(Text9.Text) = 1 And Val(Text10.Text) = 0) Or (Val(Text9.Text) > 1 And Val(Text10.Text) > 0)) And Val(Text12.Text) > 0 And Val(Text13.Text) > 0 Then
             If Val(TextBox151.Text) > 0 Then
                 ' The plate must cover the anchor span plus 1 in. Example: 4 anchors at 5 in need
@@ -220,7 +220,7 @@ Partial Public Class Form1
         End If
         Call initial_image()
     End Sub
-    Private Sub RunToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RunToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RunToolStripMenuItem.Click
         Me.TabControl1.SelectedIndex = 0
     End Sub
 End Class

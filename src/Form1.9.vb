@@ -10,7 +10,7 @@ Partial Public Class Form1
         If Me.Width > 864 * dpiRATIO Then Me.Width = 864 * dpiRATIO
     End Sub
 
-    Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+    Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
         Dim UserManual = "https://secure.vendor.example/product/download.php?isbn=520080623"
         Process.Start(UserManual)
     End Sub

@@ -120,7 +120,7 @@ Module Module1
     Public simp_prntpagenumber As Integer
     Public forprintcounter As Integer
     Public simp_forprintcounter As Integer
-    Public forprint(50000, 1) As String
-    Public simp_forprint(50000, 1) As String
+    Public forprint(50000, 2) As String
+    Public simp_forprint(50000, 2) As String
 
 End Module
