@@ -2,6 +2,8 @@ Imports System.Collections.Concurrent
 Imports System.Reflection
 Imports System.Threading
 
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Runs each test's work on one STA thread, because the program's default form instances belong
 ''' to the thread that made them, and answers the modal dialogs the program opens on the way.
