@@ -1,0 +1,70 @@
+Imports WindowsApplication1.Module1
+
+Public Class OutputTests
+
+    <Fact>
+    Public Sub ReportWindowSwitchesViewsAndPagesThroughBothButtonSets()
+        Program.Start()
+        TestUi.Run(Sub()
+                       Program.TypeFourAnchors("2", "1")
+                       Program.Form1.RunToolStripMenuItem.PerformClick()
+                       Dim o As WindowsApplication1.Output = Program.Output
+                       Assert.True(o.Visible)
+                       Dim simpleFirst As Image = o.PictureBox1.Image
+                       Assert.True(disppagenumber > 2)
+                       Assert.Equal(CStr(disppagenumber), o.Label1.Text)
+
+                       o.DetailedOutputButton.PerformClick()
+                       Dim detailedFirst As Image = o.PictureBox1.Image
+                       Assert.NotSame(simpleFirst, detailedFirst)
+                       Dim pages As New List(Of Image) From {detailedFirst}
+                       While o.NextButton.Enabled
+                           o.NextButton.PerformClick()
+                           pages.Add(o.PictureBox1.Image)
+                       End While
+                       Assert.Equal(disppagenumber, pages.Distinct().Count())
+                       o.FirstIconButton.PerformClick()
+                       Assert.Same(detailedFirst, o.PictureBox1.Image)
+                       Assert.False(o.PreviousIconButton.Enabled)
+                       o.NextIconButton.PerformClick()
+                       Assert.Same(pages(1), o.PictureBox1.Image)
+                       o.LastButton.PerformClick()
+                       Assert.Same(pages.Last(), o.PictureBox1.Image)
+                       o.PreviousButton.PerformClick()
+                       Assert.Same(pages(pages.Count - 2), o.PictureBox1.Image)
+                       o.FirstButton.PerformClick()
+                       Assert.Same(detailedFirst, o.PictureBox1.Image)
+
+                       o.SimpleOutputButton.PerformClick()
+                       Assert.Same(simpleFirst, o.PictureBox1.Image)
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LinesThatWouldPassTheBottomMarginStartANewPage()
+        Program.Start()
+        TestUi.Run(Sub()
+                       Program.TypeFourAnchors("2", "1")
+                       Program.Form1.RunToolStripMenuItem.PerformClick()
+                       Dim o As WindowsApplication1.Output = Program.Output
+                       Dim pages As Integer = disppagenumber
+                       Dim bottom As Single = dispallowedH + dispTopMarg - 15
+                       ' One more line fits exactly at the bottom; the next one starts a new page.
+                       dispYLOC = bottom - 20
+                       o.NewLine(1)
+                       Assert.Equal(bottom, dispYLOC)
+                       Assert.Equal(pages, disppagenumber)
+                       o.NewLine(1)
+                       Assert.Equal(pages + 1, disppagenumber)
+                       Assert.Equal(CSng(dispTopMarg + 5 - 20), dispYLOC)
+                       ' CheckLine keeps a block of lines together on the next page.
+                       dispYLOC = bottom - 40
+                       o.CheckLine(2)
+                       Assert.Equal(pages + 1, disppagenumber)
+                       o.CheckLine(3)
+                       Assert.Equal(pages + 2, disppagenumber)
+                       o.Close()
+                   End Sub)
+    End Sub
+
+End Class
