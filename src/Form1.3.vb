@@ -44,7 +44,7 @@ Partial Public Class Form1
             If Title = "Anchor Pro v2 Free Edition" Then
 
                 i = MsgBox("Restrictions apply to maximum number of anchors, code preferences, and material properties in this free version.")
-                Combo92.Text = "MSJC 2011"
+                Combo92.Text = "MSJC 2016"
                 Combo91.Text = "ASD"
                 Text6.Text = "2500"
                 Combo2.Text = "ASTM A307 Grade A"

@@ -49,6 +49,13 @@ Partial Public Class Form1
         Me.Dispose()
 
     End Sub
+    ''' <summary>
+    ''' Mono validates every input box before the form closes, where Windows checks only the focused
+    ''' one; each box is checked when it is left, so closing runs none of those checks again.
+    ''' </summary>
+    Public Overrides Function ValidateChildren() As Boolean
+        Return True
+    End Function
     Private Sub Text_Validating(ByVal sender As Object, ByVal e As System.EventArgs) Handles Text4.Validating, Text5.Validating
         ' The embedment length in Text4 may not exceed the value in Text16. The check runs only
         ' when both values are positive.

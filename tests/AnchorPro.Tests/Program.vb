@@ -20,18 +20,22 @@ Public Module Program
         End Get
     End Property
 
+    ''' <summary>Shows the program's main form, unless it is open, answering the licence notice.</summary>
     Public Sub Start()
-        If StartDialogs IsNot Nothing Then Exit Sub
+        Dim open As Boolean
+        TestUi.Run(Sub() open = Form1.Visible)
+        If open Then Exit Sub
         TestUi.Answers.Enqueue(Sub(f) CType(f, WindowsApplication1.KeyError).CloseButton.PerformClick())
         TestUi.Run(Sub()
                        Form1.Show()
+                       If StartTitle IsNot Nothing Then Exit Sub
                        StartTitle = Form1.Text
                        StartLabel4 = Form1.Label4.Text
                        StartCode = Form1.Combo92.Text
                        StartFy = Form1.Text17.Text
                        StartPlan = New Bitmap(Form1.PictureBox1.Image)
                    End Sub)
-        StartDialogs = New List(Of String)(TestUi.Dialogs)
+        If StartDialogs Is Nothing Then StartDialogs = New List(Of String)(TestUi.Dialogs)
     End Sub
 
     ''' <summary>
@@ -41,8 +45,11 @@ Public Module Program
     Public Sub TypeFourAnchors(ByVal tension As String, ByVal shearX As String)
         Dim f As WindowsApplication1.Form1 = Form1
         If Output.Visible Then Output.Close()
+        f.TabControl1.SelectedIndex = 0
         f.ComboBox51.Text = "Grid"
+        f.Text1.Focus()
         f.Text1.Text = "4"
+        f.Text8.Focus()
         f.Text8.Text = "2" : f.Text9.Text = "2"
         f.Text10.Text = "6" : f.Text11.Text = "6"
         f.Text12.Text = "4" : f.Text13.Text = "4" : f.Text14.Text = "4" : f.Text15.Text = "4"
@@ -53,6 +60,15 @@ Public Module Program
         f.TextBox1013.Text = tension : f.TextBox1022.Text = shearX
         f.TextBox1015.Text = "" : f.TextBox1017.Text = "" : f.TextBox1024.Text = "" : f.TextBox1026.Text = ""
     End Sub
+
+    ''' <summary>Answers an open or save dialog as a user does: types the path, presses Open or Save.</summary>
+    Public Function ChooseFile(ByVal path As String) As Action(Of Form)
+        Return Sub(dialog)
+                   Dim controls As List(Of Control) = dialog.Controls.Cast(Of Control)().ToList()
+                   controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
+                   controls.OfType(Of Button)().First(Function(b) b.Text = "Open" Or b.Text = "Save").PerformClick()
+               End Sub
+    End Function
 
     ''' <summary>The simplified (simp = True) or detailed report's stored lines, one string.</summary>
     Public Function Report(ByVal simp As Boolean) As String

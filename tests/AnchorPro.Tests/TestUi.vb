@@ -38,6 +38,7 @@ Public Module TestUi
         work.Add(Sub()
                      Messages.Clear()
                      Dialogs.Clear()
+                     answered.Clear()
                      Dim timer As New System.Windows.Forms.Timer With {.Interval = 25}
                      AddHandler timer.Tick, AddressOf AnswerDialogs
                      timer.Start()
@@ -56,18 +57,26 @@ Public Module TestUi
         If failure IsNot Nothing Then Throw New Exception(failure.ToString(), failure)
     End Sub
 
+    Private ReadOnly answered As New HashSet(Of Form)
+
+    ''' <summary>
+    ''' Answers each newly opened modal form once. The answer is posted rather than run in the tick,
+    ''' so that a dialog it opens in turn is answered by a later tick.
+    ''' </summary>
     Private Sub AnswerDialogs(ByVal sender As Object, ByVal e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            If f.IsDisposed OrElse Not f.Visible OrElse Not f.Modal Then Continue For
+            If f.IsDisposed OrElse Not f.Visible OrElse Not f.Modal OrElse Not answered.Add(f) Then Continue For
             Dim text As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+            Dim answer As Action(Of Form) = Sub(dialog) dialog.Close()
             If text IsNot Nothing Then
                 Messages.Add(CStr(text.GetValue(f)))
-                f.Close()
             Else
                 Dialogs.Add(f.Name)
-                If Answers.Count > 0 Then Answers.Dequeue()(f) Else f.Close()
+                If Answers.Count > 0 Then answer = Answers.Dequeue()
             End If
+            f.BeginInvoke(answer, f)
         Next
+        answered.RemoveWhere(Function(f) f.IsDisposed OrElse Not f.Visible)
     End Sub
 
 End Module
