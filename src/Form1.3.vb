@@ -197,7 +197,9 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ManualToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ManualToolStripMenuItem.Click
-        Process.Start("http://www.downloads.example/product/download.php?isbn=520080609M")
+        Dim Manual = "http://www.downloads.example/product/download.php?isbn=520080609M"
+        ' Mono cannot hand an address to the browser itself on Linux; xdg-open does it there.
+        If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("xdg-open", Manual) Else Process.Start(Manual)
     End Sub
 
 

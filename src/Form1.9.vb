@@ -12,7 +12,7 @@ Partial Public Class Form1
 
     Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
         Dim UserManual = "https://secure.vendor.example/product/download.php?isbn=520080623"
-        Process.Start(UserManual)
+        If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("xdg-open", UserManual) Else Process.Start(UserManual)
     End Sub
 
 #Region "INItial image"
