@@ -49,7 +49,7 @@ Module Module1
     Public Lbmin As Double
     Public Eb As Double
     Public tm As Double
-    Public ifplate As String = "NO"
+    Public ifplate As String
     Public PLX As Double
     Public PLY As Double
     Public PLCLEFT As Double

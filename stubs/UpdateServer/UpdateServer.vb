@@ -4,7 +4,11 @@
 Module UpdateServer
 
     Sub Main(ByVal args As String())
-        Dim newest As String = If(args.Length > 0, args(0), "2.0.0")
+        If args.Length = 0 Then
+            Console.WriteLine("usage: UpdateServer <newest version> [prefix]")
+            Return
+        End If
+        Dim newest As String = args(0)
         Dim listener As New System.Net.HttpListener()
         listener.Prefixes.Add(If(args.Length > 1, args(1), "http://127.0.0.1:8765/"))
         listener.Start()
