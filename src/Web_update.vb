@@ -21,7 +21,7 @@ Module Web_update
                 newest = New System.Version(client.DownloadString(ConfigurationManager.AppSettings("UpdateServer")).Trim())
             End Using
         Catch ex As Exception
-            newest = Nothing
+            ' Unreachable server or no version number: newest stays Nothing.
         End Try
 
         If newest Is Nothing Then

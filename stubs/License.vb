@@ -4,12 +4,9 @@
 Module License
 
     ''' <summary>
-    ''' Reads License.txt beside the program and refuses whatever key it holds.
+    ''' Refuses whatever key License.txt beside the program holds.
     ''' </summary>
     Public Sub TestDecoding()
-        Dim key As String = ""
-        Dim keyFile As String = System.IO.Path.Combine(System.IO.Path.GetDirectoryName(Application.ExecutablePath), "License.txt")
-        If System.IO.File.Exists(keyFile) Then key = System.IO.File.ReadAllText(keyFile).Trim()
         perm_licns = False
     End Sub
 
