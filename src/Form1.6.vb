@@ -101,6 +101,9 @@ Partial Public Class Form1
         End If
         intX = Screen.PrimaryScreen.Bounds.Width
         intY = Screen.PrimaryScreen.Bounds.Height
+        ' Form1_SizeChanged's cap. Under a window manager Mono reports the height with the title
+        ' bar, and without this cap that handler sets the height again without end.
+        MaximumSize = New Size(864 * dpiRATIO, 654 * dpiRATIO)
         Height = 654 * dpiRATIO
         Width = 864 * dpiRATIO
 
