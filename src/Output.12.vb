@@ -32,6 +32,14 @@ Partial Class Output
         YLOC = TopMarg + 5
         XLOC = LeftMarg + 5
 
+        ' Mono's printer page draws text 100/72 too large against lines in hundredths of an inch;
+        ' points scaled by 0.72 give both the same unit. Its Graphics goes on from page to page, so
+        ' the scale is set afresh rather than compounded. A preview already draws right.
+        If Environment.OSVersion.Platform = PlatformID.Unix AndAlso Not CType(sender, Printing.PrintDocument).PrintController.IsPreview Then
+            e.Graphics.PageUnit = GraphicsUnit.Point
+            e.Graphics.ResetTransform()
+            e.Graphics.ScaleTransform(0.72, 0.72)
+        End If
         e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
         e.Graphics.TextRenderingHint = Drawing.Text.TextRenderingHint.ClearTypeGridFit
         e.Graphics.CompositingQuality = Drawing2D.CompositingQuality.HighQuality
@@ -47,14 +55,12 @@ Partial Class Output
         ' and taller than the usable area.
         e.Graphics.DrawRectangle(TablePen, LeftMarg - 5, TopMarg - 10, allowedL + 10, allowedH + 10)
 
-        Dim sf2 As New System.Drawing.StringFormat
-        sf2.FormatFlags = Drawing.StringFormatFlags.DirectionVertical
-        ' The width is measured without the vertical format, so it gives the length of the text
-        ' along its vertical run.
+        ' The width is measured unturned, so it gives the length of the text along its vertical
+        ' run.
         Dim w As Integer = e.Graphics.MeasureString(licns_text, HFFont).Width
         ' This centres the vertical licence text on the usable height, just right of the border.
         ' For example, allowedH 840 and w 300 give a top of TopMarg + 270.
-        e.Graphics.DrawString(licns_text, HFFont, blackBrush, LeftMarg + allowedL + 10, TopMarg + 0.5 * allowedH - 0.5 * w, sf2)
+        DrawLicenceLine(e.Graphics, LeftMarg + allowedL + 10, TopMarg + 0.5 * allowedH - 0.5 * w)
 
         HeaderPrint(e.Graphics)
         FooterPrint(e.Graphics, firstprntpage)

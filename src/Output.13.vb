@@ -23,6 +23,12 @@ Partial Public Class Output
         YLOC = TopMarg + 5
         XLOC = LeftMarg + 5
 
+        ' As in outputprint: Mono's printer page takes points scaled to hundredths of an inch.
+        If Environment.OSVersion.Platform = PlatformID.Unix AndAlso Not CType(sender, PrintDocument).PrintController.IsPreview Then
+            e.Graphics.PageUnit = GraphicsUnit.Point
+            e.Graphics.ResetTransform()
+            e.Graphics.ScaleTransform(0.72, 0.72)
+        End If
         e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
         e.Graphics.TextRenderingHint = System.Drawing.Text.TextRenderingHint.ClearTypeGridFit
         e.Graphics.CompositingQuality = Drawing2D.CompositingQuality.HighQuality
@@ -38,12 +44,10 @@ Partial Public Class Output
         ' The border sits 5 left of and 10 above the text area, and is 10 wider and taller than
         ' it.
         e.Graphics.DrawRectangle(TablePen, LeftMarg - 5, TopMarg - 10, allowedL + 10, allowedH + 10)
-        Dim Rotater As New StringFormat
-        Rotater.FormatFlags = StringFormatFlags.DirectionVertical
         Dim lic_size = CInt(e.Graphics.MeasureString(licns_text, HFFont).Width)
         ' The licence text runs vertically beside the right border and is centred on the frame.
         ' Example: allowedH 800 and a length of 400 start it at TopMarg + 200.
-        e.Graphics.DrawString(licns_text, HFFont, blackBrush, LeftMarg + allowedL + 10, TopMarg + 0.5 * allowedH - 0.5 * lic_size, Rotater)
+        DrawLicenceLine(e.Graphics, LeftMarg + allowedL + 10, TopMarg + 0.5 * allowedH - 0.5 * lic_size)
 
 
         simp_HeaderPrint(e.Graphics)

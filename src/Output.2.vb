@@ -215,14 +215,12 @@ Partial Public Class Output
             licns_text = "This Is an Unlicensed Demo Copy of Anchor Pro"
         End If
 
-        Dim lsf As New StringFormat
-        lsf.FormatFlags = StringFormatFlags.DirectionVertical
         ' The text is drawn vertically, so its measured horizontal width becomes its height on the
         ' page.
         Dim LicnsBoxWidth As Integer = CInt(simp_g(simp_disppagenumber - 1).MeasureString(licns_text, HFFont).Width)
         ' Places the notice just right of the frame and centred on the text area. For example,
         ' with dispTopMarg 50, dispallowedH 900 and a width of 300, y = 50 + 450 - 150 = 350.
-        simp_g(simp_disppagenumber - 1).DrawString(licns_text, HFFont, blackBrush, CSng((dispLeftMarg) + dispallowedL + 10), CSng((dispTopMarg) + (0.5 * dispallowedH) - (0.5 * LicnsBoxWidth)), lsf)
+        DrawLicenceLine(simp_g(simp_disppagenumber - 1), CSng((dispLeftMarg) + dispallowedL + 10), CSng((dispTopMarg) + (0.5 * dispallowedH) - (0.5 * LicnsBoxWidth)))
 
     End Sub
 
@@ -246,11 +244,21 @@ Partial Public Class Output
 
         g(disppagenumber - 1).DrawRectangle(TablePen, dispLeftMarg - 5, dispTopMarg - 10, dispallowedL + 10, dispallowedH + 15)
 
-        Dim lsf As New StringFormat
-        lsf.FormatFlags = StringFormatFlags.DirectionVertical
         Dim LicnsBoxWidth As Integer = CInt(g(disppagenumber - 1).MeasureString(licns_text, HFFont).Width)
-        g(disppagenumber - 1).DrawString(licns_text, HFFont, blackBrush, CSng((dispLeftMarg) + dispallowedL + 10), CSng((dispTopMarg) + (0.5 * dispallowedH) - (0.5 * LicnsBoxWidth)), lsf)
+        DrawLicenceLine(g(disppagenumber - 1), CSng((dispLeftMarg) + dispallowedL + 10), CSng((dispTopMarg) + (0.5 * dispallowedH) - (0.5 * LicnsBoxWidth)))
 
+    End Sub
+
+    ''' <summary>
+    ''' Draws licns_text reading top to bottom, its left edge at x and its top at y. It is turned
+    ''' by a 90 degree rotation, because Mono draws nothing for StringFormatFlags.DirectionVertical.
+    ''' </summary>
+    Private Sub DrawLicenceLine(ByVal gr As Graphics, ByVal x As Single, ByVal y As Single)
+        Dim before As Drawing2D.Matrix = gr.Transform
+        gr.TranslateTransform(x + gr.MeasureString(licns_text, HFFont).Height, y)
+        gr.RotateTransform(90)
+        gr.DrawString(licns_text, HFFont, blackBrush, 0, 0)
+        gr.Transform = before
     End Sub
 
     Public Sub NewPage()

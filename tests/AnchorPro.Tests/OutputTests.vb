@@ -41,6 +41,29 @@ Public Class OutputTests
     End Sub
 
     <Fact>
+    Public Sub BothReportsShowTheLicenceLineBesideTheFrame()
+        Program.Start()
+        TestUi.Run(Sub()
+                       Program.TypeFourAnchors("2", "1")
+                       Program.Form1.RunToolStripMenuItem.PerformClick()
+                       Dim o As WindowsApplication1.Output = Program.Output
+                       Dim simple As New Bitmap(o.PictureBox1.Image)
+                       o.DetailedOutputButton.PerformClick()
+                       For Each page As Bitmap In {simple, New Bitmap(o.PictureBox1.Image)}
+                           ' The strip right of the frame holds only the licence line.
+                           Dim dark As Integer = 0
+                           For x As Integer = dispLeftMarg + dispallowedL + 7 To dispLeftMarg + dispallowedL + 30
+                               For y As Integer = dispTopMarg To dispTopMarg + dispallowedH
+                                   If page.GetPixel(x, y).GetBrightness() < 0.5 Then dark += 1
+                               Next
+                           Next
+                           Assert.True(dark > 200, "dark pixels beside the frame: " & dark)
+                       Next
+                       o.Close()
+                   End Sub)
+    End Sub
+
+    <Fact>
     Public Sub LinesThatWouldPassTheBottomMarginStartANewPage()
         Program.Start()
         TestUi.Run(Sub()
