@@ -201,7 +201,7 @@ Module ConcShNew
                                 End If
                             End If
                         Next
-                        lbe1i = LbeB + SX * (Ncoli - 1)
+                        lbe1i = LbeB + SY * (Ncoli - 1)
                     End If
 
                     If Nrowi = 1 Then LteY = 0 Else LteY = SX

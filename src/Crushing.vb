@@ -188,14 +188,14 @@ Module Crushing
                     End If
                 End If
 
-                ' Ratio of total shear to group strength, used by pass 2. A zero strength leaves
-                ' the ratio at 0, so that direction loses the torsion comparison.
+                ' Ratio of total shear to group strength, used by pass 2. A zero strength gives an
+                ' infinite ratio, so that direction wins the torsion comparison.
                 If x = 1 Then
                     'max force
-                    If direction = 1 And BvcX <> 0 Then MaxF_xpos = Math.Abs(Vxpos_tot / BvcX)
-                    If direction = 2 And BvcX <> 0 Then MaxF_xneg = Math.Abs(Vxneg_tot / BvcX)
-                    If direction = 3 And BvcY <> 0 Then MaxF_ypos = Math.Abs(Vypos_tot / BvcY)
-                    If direction = 4 And BvcY <> 0 Then MaxF_yneg = Math.Abs(Vyneg_tot / BvcY)
+                    If direction = 1 Then MaxF_xpos = Math.Abs(Vxpos_tot / BvcX)
+                    If direction = 2 Then MaxF_xneg = Math.Abs(Vxneg_tot / BvcX)
+                    If direction = 3 Then MaxF_ypos = Math.Abs(Vypos_tot / BvcY)
+                    If direction = 4 Then MaxF_yneg = Math.Abs(Vyneg_tot / BvcY)
                 End If
 
                 If x = 2 Then

@@ -19,6 +19,9 @@ Partial Public Class Form1
             dirpath = Path.GetDirectoryName(filepath)
             filename = Path.GetFileName(filepath)
             openfile(3)
+            ' A file that fails part way is closed and named, and a plain Save then asks for a
+            ' name rather than writing over it.
+            If Err.Number <> 0 Then MsgBox("The input file could not be read completely: " & Err.Description) : FileClose(3) : filepath = ""
 
             ' A single anchor forces these fields to 0 and locks them. Text1_Validating applies
             ' the same rule when the count is edited.
@@ -101,6 +104,7 @@ Partial Public Class Form1
             dirpath = Path.GetDirectoryName(filepath)
             filename = Path.GetFileName(filepath)
             filesave(2)
+            If Err.Number <> 0 Then MsgBox("The file could not be saved: " & Err.Description) : FileClose(2) : filepath = ""
 
         End If
     End Sub
@@ -131,6 +135,7 @@ Partial Public Class Form1
         End If
 
         filesave(1)
+        If Err.Number <> 0 Then MsgBox("The file could not be saved: " & Err.Description) : FileClose(1) : filepath = ""
 
         If x = 0 Then
             FileSaved.Show()
@@ -345,9 +350,10 @@ Partial Public Class Form1
                 TextBox155.Text = ""
                 TextBox156.Text = ""
             Else
-                ' A perimeter layout counts only the outer ring: rows*cols - (rows-2)*(cols-2).
-                ' For example, 3 x 4 gives 12 - 1*2 = 10. A mismatch clears the whole layout.
-                If ComboBox51.Text = "Perimeter" And (Val(Text1.Text) <> Val(Text8.Text) * Val(Text9.Text) - (Val(Text8.Text) - 2) * (Val(Text9.Text) - 2)) Then
+                ' A perimeter layout counts only the outer ring: rows*cols - (rows-2)*(cols-2),
+                ' with no interior when a side is 1. For example, 3 x 4 gives 12 - 1*2 = 10 and
+                ' 1 x 4 gives 4. A mismatch clears the whole layout.
+                If ComboBox51.Text = "Perimeter" And (Val(Text1.Text) <> Val(Text8.Text) * Val(Text9.Text) - Math.Max(Val(Text8.Text) - 2, 0) * Math.Max(Val(Text9.Text) - 2, 0)) Then
                     Text8.Text = ""
                     Text9.Text = ""
                     Text10.Text = ""
@@ -446,7 +452,9 @@ Partial Public Class Form1
             Text11.ReadOnly = True
             TextBox162.Text = "0.0"
             TextBox162.Enabled = False
-            Text11.Focus()
+            ' Focus moves on only when the count was not typed in the rows or columns box,
+            ' so that a count of more than one digit is not cut off.
+            If Not (Text8.Focused Or Text9.Focused) Then Text11.Focus()
         End If
 
         ' A "0" left over from a single-row layout is cleared when there are multiple rows again;
@@ -462,7 +470,7 @@ Partial Public Class Form1
                 Case Else
                     Text11.Text = current
             End Select
-            Text11.Focus()
+            If Not (Text8.Focused Or Text9.Focused) Then Text11.Focus()
             Text11.ReadOnly = False
             TextBox162.Enabled = True
         End If

@@ -84,7 +84,9 @@ hsk28:
             Text10.ReadOnly = True
             TextBox161.Text = 0 & "." & 0
             TextBox161.Enabled = False
-            Text10.Focus()
+            ' Focus moves on only when the count was not typed in the rows or columns box,
+            ' so that a count of more than one digit is not cut off.
+            If Not (Text8.Focused Or Text9.Focused) Then Text10.Focus()
         End If
 
         If Val(Text9.Text) > 1 Then
@@ -101,7 +103,7 @@ hsk28:
                     Text10.Text = mystring
             End Select
 
-            Text10.Focus()
+            If Not (Text8.Focused Or Text9.Focused) Then Text10.Focus()
             Text10.ReadOnly = False
             TextBox161.Enabled = True
         End If

@@ -88,10 +88,10 @@ Partial Public Class Form1
             PLCBOTTOM = LbeB - 0.5 'distance from bottom rim of plate to anchor centerline
         End If
 
-        ' A zero entry means no eccentricity, even when the plate centre is offset from the anchor
-        ' group centre.
+        ' A zero entry puts the load at the anchor group centre, which is offset from the plate
+        ' centre when the plate is.
         If Val(TextBox161.Text) = 0 Then
-            PRECCX = 0
+            PRECCX = LbeL + (NCOL - 1) * SX / 2 - PLCLEFT - PLX / 2
         Else
             ' The entry is measured from the anchor group centre and is shifted here to the plate
             ' centre. Example: LbeL = 4, NCOL = 3, SX = 6 puts the group centre 10 in from the
@@ -101,9 +101,9 @@ Partial Public Class Form1
         End If
 
         If Val(TextBox162.Text) = 0 Then
-            PRECCY = 0
+            PRECCY = LbeB + (NROW - 1) * SY / 2 - PLCBOTTOM - PLY / 2
         Else
-            PRECCY = LbeT + (NROW - 1) * SY / 2 - PLCTOP - PLY / 2 + Val(TextBox162.Text)  'eccentricity of axial load in y-direction
+            PRECCY = LbeB + (NROW - 1) * SY / 2 - PLCBOTTOM - PLY / 2 + Val(TextBox162.Text)  'eccentricity of axial load in y-direction
         End If
 
         'SPECIFY OTHER INPUT
@@ -167,11 +167,11 @@ Partial Public Class Form1
         If NCOL <= 0 Then MsgBox("Improper number of columns specified!") : Exit Sub
 
         ' Only "Grid" and "Perimeter" are count-checked. A 3 x 4 perimeter holds 12 - (1 x 2) = 10
-        ' anchors.
+        ' anchors, and a single row or column has no interior.
         If arrtype = "Grid" And NROW * NCOL <> N Then
             MsgBox("Wrong number of row/column specified!")
             Exit Sub
-        ElseIf arrtype = "Perimeter" And NROW * NCOL - (NROW - 2) * (NCOL - 2) <> N Then
+        ElseIf arrtype = "Perimeter" And NROW * NCOL - Math.Max(NROW - 2, 0) * Math.Max(NCOL - 2, 0) <> N Then
             MsgBox("Wrong number of row/column specified!")
             Exit Sub
         End If

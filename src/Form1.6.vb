@@ -242,6 +242,7 @@ Partial Public Class Form1
         g.DrawString(drawString, drawFontBoldSmall, Brushes.Black, 433 * dpiRATIO, 404 * dpiRATIO)
         drawString = ","
         g.DrawString(drawString, drawFontBoldLarge, Brushes.Black, 447 * dpiRATIO, 399 * dpiRATIO)
+        drawFontBold.Dispose() : drawFontBoldSmall.Dispose() : drawFontBoldLarge.Dispose()
 
     End Sub
 

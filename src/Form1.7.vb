@@ -21,6 +21,7 @@ Partial Public Class Form1
         ' The second label repeats the first one's offsets, shifted 100 pixels to the right.
         G.DrawString("e", myFont3, Brushes.Black, 188 * dpiRATIO, 67 * dpiRATIO)
         G.DrawString("y", myFontdbelow, Brushes.Black, 198 * dpiRATIO, 72 * dpiRATIO)
+        myFont3.Dispose() : myFontdbelow.Dispose()
 
 
     End Sub
@@ -61,6 +62,7 @@ Partial Public Class Form1
         G.DrawString("c", myFont3, Brushes.Black, 370 * dpiRATIO, 42 * dpiRATIO)
         G.DrawString("p  B", myFontdbelow, Brushes.Black, 378 * dpiRATIO, 47 * dpiRATIO)
         G.DrawString(",", myFontcomma, Brushes.Black, 385 * dpiRATIO, 44 * dpiRATIO)
+        myFont3.Dispose() : myFontdbelow.Dispose() : myFontcomma.Dispose()
 
 
     End Sub
@@ -83,6 +85,7 @@ Partial Public Class Form1
             value = "u"
         End If
         G.DrawString(value, myFontdbelow, Brushes.Black, 690 * dpiRATIO, 40 * dpiRATIO)
+        myFont3.Dispose() : myFontdbelow.Dispose() : myFontdbelow2.Dispose()
 
     End Sub
 

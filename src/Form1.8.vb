@@ -35,6 +35,7 @@ Partial Public Class Form1
         g.DrawString(str, rectBrush, Brushes.Black, 324 * dpiRATIO, 187 * dpiRATIO)
         str = "z"
         g.DrawString(str, rectBrush2, Brushes.Black, 336 * dpiRATIO, 192 * dpiRATIO)
+        rectBrush.Dispose() : rectBrush2.Dispose()
 
     End Sub
 

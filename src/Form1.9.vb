@@ -462,6 +462,8 @@ Partial Public Class Form1
 
         End If
 
+        g.Dispose()
+        If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
         PictureBox1.Image = pic
     End Sub
 

@@ -86,7 +86,7 @@ Module Module2
         If Design = "ASD" Then
             Output.bold_regsubreg("nB", "as")
         Else
-            Output.bold_regsubreg("ϕnB", "as")
+            Output.bold_regsubreg("ϕnB", "ans")
         End If
 
         Output.NewLine(2)

@@ -8,14 +8,15 @@ Partial Public Class Output
     ''' </summary>
     Private Sub HeaderDisplay(ByVal headergraph As Graphics)
 
-        Dim lg As New Bitmap(My.Resources.Logo)
-        ' Scaling the logo's resolution by DpiX / 96 keeps it the same size on screen at any DPI.
-        ' A 100 px logo draws 64 px wide at 96 DPI (resolution 150) and still 64 px at 144 DPI
-        ' (resolution 225).
-        lg.SetResolution(150 * (headergraph.DpiX / 96), (150 * (headergraph.DpiX / 96)))
-        ' The logo starts 4 units right of the box's right border (x offset -77 against -81) and 1
-        ' unit above its top line (-96 against -95), so it sits just outside the table.
-        headergraph.DrawImage(lg, dispLeftMarg + dispallowedL + 8 - 85, dispTopMarg - 96)
+        Using logo As Bitmap = My.Resources.Logo, lg As New Bitmap(logo)
+            ' Scaling the logo's resolution by DpiX / 96 keeps it the same size on screen at any DPI.
+            ' A 100 px logo draws 64 px wide at 96 DPI (resolution 150) and still 64 px at 144 DPI
+            ' (resolution 225).
+            lg.SetResolution(150 * (headergraph.DpiX / 96), (150 * (headergraph.DpiX / 96)))
+            ' The logo starts 4 units right of the box's right border (x offset -77 against -81) and 1
+            ' unit above its top line (-96 against -95), so it sits just outside the table.
+            headergraph.DrawImage(lg, dispLeftMarg + dispallowedL + 8 - 85, dispTopMarg - 96)
+        End Using
 
 
 
@@ -67,9 +68,10 @@ Partial Public Class Output
     ''' </summary>
     Private Sub simp_HeaderDisplay(ByVal headergraph As Graphics)
 
-        Dim lg As New Bitmap(My.Resources.Logo)
-        lg.SetResolution(150 * (headergraph.DpiX / 96), (150 * (headergraph.DpiX / 96)))
-        headergraph.DrawImage(lg, dispLeftMarg + dispallowedL + 8 - 85, dispTopMarg - 96)
+        Using logo As Bitmap = My.Resources.Logo, lg As New Bitmap(logo)
+            lg.SetResolution(150 * (headergraph.DpiX / 96), (150 * (headergraph.DpiX / 96)))
+            headergraph.DrawImage(lg, dispLeftMarg + dispallowedL + 8 - 85, dispTopMarg - 96)
+        End Using
 
 
 
@@ -110,13 +112,14 @@ Partial Public Class Output
     ''' </summary>
     Private Sub HeaderPrint(ByVal headergraph As Graphics)
 
-        Dim lg As New Bitmap(My.Resources.Logo)
-        ' A fixed resolution of 145 draws the logo at 1/145 inch per pixel on the printer,
-        ' whatever the printer's DPI.
-        lg.SetResolution(145, 145)
-        ' The logo starts 5 units right of the box's right border (-85 against -90) and 1 unit
-        ' above the top line.
-        headergraph.DrawImage(lg, LeftMarg + allowedL + 5 - 90, TopMarg - 104)
+        Using logo As Bitmap = My.Resources.Logo, lg As New Bitmap(logo)
+            ' A fixed resolution of 145 draws the logo at 1/145 inch per pixel on the printer,
+            ' whatever the printer's DPI.
+            lg.SetResolution(145, 145)
+            ' The logo starts 5 units right of the box's right border (-85 against -90) and 1 unit
+            ' above the top line.
+            headergraph.DrawImage(lg, LeftMarg + allowedL + 5 - 90, TopMarg - 104)
+        End Using
 
         headergraph.DrawString("Anchor Pro v" & PrVersion & " Detailed Output", HFFont, blackBrush, LeftMarg, TopMarg - 123)
 
@@ -154,9 +157,10 @@ Partial Public Class Output
     ''' </summary>
     Private Sub simp_HeaderPrint(ByVal headergraph As Graphics)
 
-        Dim lg As New Bitmap(My.Resources.Logo)
-        lg.SetResolution(145, 145)
-        headergraph.DrawImage(lg, LeftMarg + allowedL + 5 - 90, TopMarg - 104)
+        Using logo As Bitmap = My.Resources.Logo, lg As New Bitmap(logo)
+            lg.SetResolution(145, 145)
+            headergraph.DrawImage(lg, LeftMarg + allowedL + 5 - 90, TopMarg - 104)
+        End Using
 
         headergraph.DrawString("Anchor Pro v" & PrVersion & " Simple Output", HFFont, blackBrush, LeftMarg, TopMarg - 123)
 

@@ -259,6 +259,7 @@ Partial Public Class Output
         gr.RotateTransform(90)
         gr.DrawString(licns_text, HFFont, blackBrush, 0, 0)
         gr.Transform = before
+        before.Dispose()
     End Sub
 
     Public Sub NewPage()
@@ -356,9 +357,9 @@ Partial Public Class Output
 
         If dispYLOC > dispallowedH + dispTopMarg - 15 Then
             disppagenumber = disppagenumber + 1
-            linetag2(prntpagenumber) = forprintcounter - 1
+            linetag2(prntpagenumber) = forprintcounter - 2
             prntpagenumber = prntpagenumber + 1
-            linetag1(prntpagenumber) = forprintcounter
+            linetag1(prntpagenumber) = forprintcounter - 1
             ' firsttimecheck keeps a page's bitmap from being recreated, and its drawing lost,
             ' when that page already exists.
             If firsttimecheck(disppagenumber - 1) <> 1 Then
@@ -397,9 +398,16 @@ Partial Public Class Output
                     dispXLOC = dispXLOC + (dX + stringsize.Width)
                 Else
                     dispYLOC = dispYLOC + dY
+                    ' The entry began on the old page, so it stays in that page's print range.
                     If dispYLOC > dispallowedH + dispTopMarg - 15 Then
                         disppagenumber = disppagenumber + 1
-                        Call outputdisplay(disppagenumber)
+                        linetag2(prntpagenumber) = forprintcounter - 1
+                        prntpagenumber = prntpagenumber + 1
+                        linetag1(prntpagenumber) = forprintcounter
+                        If firsttimecheck(disppagenumber - 1) <> 1 Then
+                            Call outputdisplay(disppagenumber)
+                            firsttimecheck(disppagenumber - 1) = 1
+                        End If
                         dispYLOC = dispTopMarg + 5
                     End If
                     dispXLOC = dispLeftMarg + 5

@@ -21,12 +21,12 @@ Partial Public Class Output
         ' starts once dispYLOC passes 725.
         If dispYLOC > dispallowedH + dispTopMarg - 15 Then
             disppagenumber += 1
-            ' The item just recorded is drawn on the new page, so the old page's end drops back by
-            ' one. With forprintcounter at 10 after recording, the old page ends at 9 and the new
-            ' page's linetag1 is 10.
-            linetag2(prntpagenumber) = forprintcounter - 1
+            ' The item just recorded is drawn on the new page, so the old page ends just before it.
+            ' With forprintcounter at 10 after recording, the item is 9, the old page ends at 8
+            ' and the new page's linetag1 is 9.
+            linetag2(prntpagenumber) = forprintcounter - 2
             prntpagenumber += 1
-            linetag1(prntpagenumber) = forprintcounter
+            linetag1(prntpagenumber) = forprintcounter - 1
             ' disppagenumber is 1-based, while firsttimecheck and g are 0-based. The flag makes
             ' outputdisplay run once per page index, even if a later call crosses into a page
             ' already built.
@@ -58,9 +58,9 @@ Partial Public Class Output
         dispXLOC = Math.Max(dispXLOC, dispLeftMarg + 5)
         If dispYLOC > dispallowedH + dispTopMarg - 15 Then
             disppagenumber += 1
-            linetag2(prntpagenumber) = forprintcounter - 1
+            linetag2(prntpagenumber) = forprintcounter - 2
             prntpagenumber += 1
-            linetag1(prntpagenumber) = forprintcounter
+            linetag1(prntpagenumber) = forprintcounter - 1
             If firsttimecheck(disppagenumber - 1) <> 1 Then
                 outputdisplay(disppagenumber)
                 firsttimecheck(disppagenumber - 1) = 1
@@ -84,9 +84,9 @@ Partial Public Class Output
         dispXLOC = Math.Max(dispXLOC, dispLeftMarg + 5)
         If dispYLOC > dispallowedH + dispTopMarg - 15 Then
             disppagenumber += 1
-            linetag2(prntpagenumber) = forprintcounter - 1
+            linetag2(prntpagenumber) = forprintcounter - 2
             prntpagenumber += 1
-            linetag1(prntpagenumber) = forprintcounter
+            linetag1(prntpagenumber) = forprintcounter - 1
             If firsttimecheck(disppagenumber - 1) <> 1 Then
                 outputdisplay(disppagenumber)
                 firsttimecheck(disppagenumber - 1) = 1
@@ -113,9 +113,9 @@ Partial Public Class Output
         dispXLOC = Math.Max(dispXLOC, dispLeftMarg + 5)
         If dispYLOC > dispallowedH + dispTopMarg - 15 Then
             disppagenumber += 1
-            linetag2(prntpagenumber) = forprintcounter - 1
+            linetag2(prntpagenumber) = forprintcounter - 2
             prntpagenumber += 1
-            linetag1(prntpagenumber) = forprintcounter
+            linetag1(prntpagenumber) = forprintcounter - 1
             If firsttimecheck(disppagenumber - 1) <> 1 Then
                 outputdisplay(disppagenumber)
                 firsttimecheck(disppagenumber - 1) = 1
@@ -127,7 +127,7 @@ Partial Public Class Output
         ' The item is kept whole on one line: it stays here only if its right end is left of
         ' dispallowedL + dispLeftMarg. Otherwise it moves down dY and restarts at dispLeftMarg +
         ' 5.
-        If dispXLOC + stringsize.Width + stringSPsize.Width < dispallowedL + dispLeftMarg Then
+        If dispXLOC + stringsize.Width < dispallowedL + dispLeftMarg Then
             g(disppagenumber - 1).DrawString(prntSLtext, regSLFont, blackBrush, dispXLOC - 3, dispYLOC - 3)
             ' Symbol glyphs are drawn 3 pixels up and left, and advance 4 pixels less than
             ' measured, so they overlap the padding that MeasureString adds.
@@ -156,9 +156,9 @@ Partial Public Class Output
         dispXLOC = Math.Max(dispXLOC, dispLeftMarg + 5)
         If dispYLOC > dispallowedH + dispTopMarg - 15 Then
             disppagenumber += 1
-            linetag2(prntpagenumber) = forprintcounter - 1
+            linetag2(prntpagenumber) = forprintcounter - 2
             prntpagenumber += 1
-            linetag1(prntpagenumber) = forprintcounter
+            linetag1(prntpagenumber) = forprintcounter - 1
             If firsttimecheck(disppagenumber - 1) <> 1 Then
                 outputdisplay(disppagenumber)
                 firsttimecheck(disppagenumber - 1) = 1
@@ -184,9 +184,9 @@ Partial Public Class Output
         dispXLOC = Math.Max(dispXLOC, dispLeftMarg + 5)
         If dispYLOC > dispallowedH + dispTopMarg - 15 Then
             disppagenumber += 1
-            linetag2(prntpagenumber) = forprintcounter - 1
+            linetag2(prntpagenumber) = forprintcounter - 2
             prntpagenumber += 1
-            linetag1(prntpagenumber) = forprintcounter
+            linetag1(prntpagenumber) = forprintcounter - 1
             If firsttimecheck(disppagenumber - 1) <> 1 Then
                 outputdisplay(disppagenumber)
                 firsttimecheck(disppagenumber - 1) = 1
@@ -214,9 +214,9 @@ Partial Public Class Output
         dispXLOC = Math.Max(dispXLOC, dispLeftMarg + 5)
         If dispYLOC > dispallowedH + dispTopMarg - 15 Then
             disppagenumber += 1
-            linetag2(prntpagenumber) = forprintcounter - 1
+            linetag2(prntpagenumber) = forprintcounter - 2
             prntpagenumber += 1
-            linetag1(prntpagenumber) = forprintcounter
+            linetag1(prntpagenumber) = forprintcounter - 1
             If firsttimecheck(disppagenumber - 1) <> 1 Then
                 outputdisplay(disppagenumber)
                 firsttimecheck(disppagenumber - 1) = 1
@@ -259,9 +259,9 @@ Partial Public Class Output
         dispXLOC = Math.Max(dispXLOC, dispLeftMarg + 5)
         If dispYLOC > dispallowedH + dispTopMarg - 15 Then
             disppagenumber += 1
-            linetag2(prntpagenumber) = forprintcounter - 1
+            linetag2(prntpagenumber) = forprintcounter - 2
             prntpagenumber += 1
-            linetag1(prntpagenumber) = forprintcounter
+            linetag1(prntpagenumber) = forprintcounter - 1
             If firsttimecheck(disppagenumber - 1) <> 1 Then
                 outputdisplay(disppagenumber)
                 firsttimecheck(disppagenumber - 1) = 1
@@ -307,9 +307,9 @@ Partial Public Class Output
         dispXLOC = Math.Max(dispXLOC, dispLeftMarg + 5)
         If dispYLOC > dispallowedH + dispTopMarg - 15 Then
             disppagenumber += 1
-            linetag2(prntpagenumber) = forprintcounter - 1
+            linetag2(prntpagenumber) = forprintcounter - 2
             prntpagenumber += 1
-            linetag1(prntpagenumber) = forprintcounter
+            linetag1(prntpagenumber) = forprintcounter - 1
             If firsttimecheck(disppagenumber - 1) <> 1 Then
                 outputdisplay(disppagenumber)
                 firsttimecheck(disppagenumber - 1) = 1
@@ -351,9 +351,9 @@ Partial Public Class Output
         dispXLOC = Math.Max(dispXLOC, dispLeftMarg + 5)
         If dispYLOC > dispallowedH + dispTopMarg - 15 Then
             disppagenumber += 1
-            linetag2(prntpagenumber) = forprintcounter - 1
+            linetag2(prntpagenumber) = forprintcounter - 2
             prntpagenumber += 1
-            linetag1(prntpagenumber) = forprintcounter
+            linetag1(prntpagenumber) = forprintcounter - 1
             If firsttimecheck(disppagenumber - 1) <> 1 Then
                 outputdisplay(disppagenumber)
                 firsttimecheck(disppagenumber - 1) = 1
@@ -383,9 +383,9 @@ Partial Public Class Output
         dispXLOC = Math.Max(dispXLOC, dispLeftMarg + 5)
         If dispYLOC > dispallowedH + dispTopMarg - 15 Then
             disppagenumber += 1
-            linetag2(prntpagenumber) = forprintcounter - 1
+            linetag2(prntpagenumber) = forprintcounter - 2
             prntpagenumber += 1
-            linetag1(prntpagenumber) = forprintcounter
+            linetag1(prntpagenumber) = forprintcounter - 1
             If firsttimecheck(disppagenumber - 1) <> 1 Then
                 outputdisplay(disppagenumber)
                 firsttimecheck(disppagenumber - 1) = 1

@@ -22,10 +22,10 @@ Partial Public Class Output
         If (dispYLOC > (dispallowedH + dispTopMarg - 15)) Then
             disppagenumber = disppagenumber + 1
             ' forprintcounter has already been advanced, so forprintcounter - 1 is the index of
-            ' the run just recorded. That value closes the previous print page's range.
-            linetag2(prntpagenumber) = forprintcounter - 1
+            ' the run just recorded. The previous print page's range closes just before it.
+            linetag2(prntpagenumber) = forprintcounter - 2
             prntpagenumber = prntpagenumber + 1
-            linetag1(prntpagenumber) = forprintcounter
+            linetag1(prntpagenumber) = forprintcounter - 1
             ' outputdisplay is called only the first time a page index is reached here. A value of
             ' 1 marks that page as already set up.
             If (firsttimecheck(disppagenumber - 1) <> 1) Then
@@ -75,9 +75,9 @@ Partial Public Class Output
         dispXLOC = Math.Max(dispXLOC, dispLeftMarg + 5)
         If (dispYLOC > (dispallowedH + dispTopMarg - 15)) Then
             disppagenumber = disppagenumber + 1
-            linetag2(prntpagenumber) = forprintcounter - 1
+            linetag2(prntpagenumber) = forprintcounter - 2
             prntpagenumber = prntpagenumber + 1
-            linetag1(prntpagenumber) = forprintcounter
+            linetag1(prntpagenumber) = forprintcounter - 1
             If (firsttimecheck(disppagenumber - 1) <> 1) Then
                 outputdisplay(disppagenumber)
                 firsttimecheck(disppagenumber - 1) = 1
@@ -165,9 +165,9 @@ Partial Public Class Output
         simp_dispXLOC = Math.Max(simp_dispXLOC, dispLeftMarg + 5)
         If (simp_dispYLOC > (dispallowedH + dispTopMarg - 15)) Then
             simp_disppagenumber = simp_disppagenumber + 1
-            simp_linetag2(simp_prntpagenumber) = simp_forprintcounter - 1
+            simp_linetag2(simp_prntpagenumber) = simp_forprintcounter - 2
             simp_prntpagenumber = simp_prntpagenumber + 1
-            simp_linetag1(simp_prntpagenumber) = simp_forprintcounter
+            simp_linetag1(simp_prntpagenumber) = simp_forprintcounter - 1
             If (simp_firsttimecheck(simp_disppagenumber - 1) <> 1) Then
                 simp_outputdisplay(simp_disppagenumber)
                 simp_firsttimecheck(simp_disppagenumber - 1) = 1
@@ -193,9 +193,16 @@ Partial Public Class Output
                     simp_dispXLOC = simp_dispXLOC + (dX + stringsize.Width)
                 Else
                     simp_dispYLOC = simp_dispYLOC + dY
+                    ' The entry began on the old page, so it stays in that page's print range.
                     If (simp_dispYLOC > (dispallowedH + dispTopMarg - 15)) Then
                         simp_disppagenumber = simp_disppagenumber + 1
-                        simp_outputdisplay(simp_disppagenumber)
+                        simp_linetag2(simp_prntpagenumber) = simp_forprintcounter - 1
+                        simp_prntpagenumber = simp_prntpagenumber + 1
+                        simp_linetag1(simp_prntpagenumber) = simp_forprintcounter
+                        If (simp_firsttimecheck(simp_disppagenumber - 1) <> 1) Then
+                            simp_outputdisplay(simp_disppagenumber)
+                            simp_firsttimecheck(simp_disppagenumber - 1) = 1
+                        End If
                         simp_dispYLOC = dispTopMarg + 5
                     End If
                     simp_dispXLOC = dispLeftMarg + 5
@@ -219,9 +226,9 @@ Partial Public Class Output
         simp_dispXLOC = Math.Max(simp_dispXLOC, dispLeftMarg + 5)
         If (simp_dispYLOC > (dispallowedH + dispTopMarg - 15)) Then
             simp_disppagenumber = simp_disppagenumber + 1
-            simp_linetag2(simp_prntpagenumber) = simp_forprintcounter - 1
+            simp_linetag2(simp_prntpagenumber) = simp_forprintcounter - 2
             simp_prntpagenumber = simp_prntpagenumber + 1
-            simp_linetag1(simp_prntpagenumber) = simp_forprintcounter
+            simp_linetag1(simp_prntpagenumber) = simp_forprintcounter - 1
             If (simp_firsttimecheck(simp_disppagenumber - 1) <> 1) Then
                 simp_outputdisplay(simp_disppagenumber)
                 simp_firsttimecheck(simp_disppagenumber - 1) = 1
@@ -249,9 +256,9 @@ Partial Public Class Output
 
         If (simp_dispYLOC > (dispallowedH + dispTopMarg - 15)) Then
             simp_disppagenumber = simp_disppagenumber + 1
-            simp_linetag2(simp_prntpagenumber) = simp_forprintcounter - 1
+            simp_linetag2(simp_prntpagenumber) = simp_forprintcounter - 2
             simp_prntpagenumber = simp_prntpagenumber + 1
-            simp_linetag1(simp_prntpagenumber) = simp_forprintcounter
+            simp_linetag1(simp_prntpagenumber) = simp_forprintcounter - 1
             If simp_firsttimecheck(simp_disppagenumber - 1) <> 1 Then
                 simp_outputdisplay(simp_disppagenumber)
                 simp_firsttimecheck(simp_disppagenumber - 1) = 1
@@ -274,9 +281,9 @@ Partial Public Class Output
 
         If (simp_dispYLOC > (dispallowedH + dispTopMarg - 15)) Then
             simp_disppagenumber = simp_disppagenumber + 1
-            simp_linetag2(simp_prntpagenumber) = simp_forprintcounter - 1
+            simp_linetag2(simp_prntpagenumber) = simp_forprintcounter - 2
             simp_prntpagenumber = simp_prntpagenumber + 1
-            simp_linetag1(simp_prntpagenumber) = simp_forprintcounter
+            simp_linetag1(simp_prntpagenumber) = simp_forprintcounter - 1
             If simp_firsttimecheck(simp_disppagenumber - 1) <> 1 Then
                 simp_outputdisplay(simp_disppagenumber)
                 simp_firsttimecheck(simp_disppagenumber - 1) = 1
@@ -299,9 +306,9 @@ Partial Public Class Output
         simp_dispXLOC = Math.Max(simp_dispXLOC, dispLeftMarg + 5)
         If (simp_dispYLOC > (dispallowedH + dispTopMarg - 15)) Then
             simp_disppagenumber = simp_disppagenumber + 1
-            simp_linetag2(simp_prntpagenumber) = simp_forprintcounter - 1
+            simp_linetag2(simp_prntpagenumber) = simp_forprintcounter - 2
             simp_prntpagenumber = simp_prntpagenumber + 1
-            simp_linetag1(simp_prntpagenumber) = simp_forprintcounter
+            simp_linetag1(simp_prntpagenumber) = simp_forprintcounter - 1
             If simp_firsttimecheck(simp_disppagenumber - 1) <> 1 Then
                 simp_outputdisplay(simp_disppagenumber)
                 simp_firsttimecheck(simp_disppagenumber - 1) = 1
@@ -309,9 +316,7 @@ Partial Public Class Output
             simp_dispYLOC = dispTopMarg + 5
         End If
         stringsize = simp_g(simp_disppagenumber - 1).MeasureString(prntSLtext, regSLFont)
-        ' The fit test adds stringSPsize as well, which is the value left over from the last
-        ' superscript or subscript measurement.
-        If simp_dispXLOC + stringsize.Width + stringSPsize.Width < dispallowedL + dispLeftMarg Then
+        If simp_dispXLOC + stringsize.Width < dispallowedL + dispLeftMarg Then
             ' Symbol text is drawn 3 px left and 3 px up to line it up with regular text. The
             ' advance is trimmed by 4 px to close the padding after the glyph.
             simp_g(simp_disppagenumber - 1).DrawString(prntSLtext, regSLFont, blackBrush, simp_dispXLOC - 3, simp_dispYLOC - 3)
@@ -340,9 +345,9 @@ Partial Public Class Output
         simp_dispXLOC = Math.Max(simp_dispXLOC, dispLeftMarg + 5)
         If (simp_dispYLOC > (dispallowedH + dispTopMarg - 15)) Then
             simp_disppagenumber = simp_disppagenumber + 1
-            simp_linetag2(simp_prntpagenumber) = simp_forprintcounter - 1
+            simp_linetag2(simp_prntpagenumber) = simp_forprintcounter - 2
             simp_prntpagenumber = simp_prntpagenumber + 1
-            simp_linetag1(simp_prntpagenumber) = simp_forprintcounter
+            simp_linetag1(simp_prntpagenumber) = simp_forprintcounter - 1
             If simp_firsttimecheck(simp_disppagenumber - 1) <> 1 Then
                 simp_outputdisplay(simp_disppagenumber)
                 simp_firsttimecheck(simp_disppagenumber - 1) = 1
@@ -369,9 +374,9 @@ Partial Public Class Output
         simp_dispXLOC = Math.Max(simp_dispXLOC, dispLeftMarg + 5)
         If (simp_dispYLOC > (dispallowedH + dispTopMarg - 15)) Then
             simp_disppagenumber = simp_disppagenumber + 1
-            simp_linetag2(simp_prntpagenumber) = simp_forprintcounter - 1
+            simp_linetag2(simp_prntpagenumber) = simp_forprintcounter - 2
             simp_prntpagenumber = simp_prntpagenumber + 1
-            simp_linetag1(simp_prntpagenumber) = simp_forprintcounter
+            simp_linetag1(simp_prntpagenumber) = simp_forprintcounter - 1
             If simp_firsttimecheck(simp_disppagenumber - 1) <> 1 Then
                 simp_outputdisplay(simp_disppagenumber)
                 simp_firsttimecheck(simp_disppagenumber - 1) = 1
@@ -395,9 +400,9 @@ Partial Public Class Output
         simp_dispXLOC = Math.Max(simp_dispXLOC, dispLeftMarg + 5)
         If (simp_dispYLOC > (dispallowedH + dispTopMarg - 15)) Then
             simp_disppagenumber = simp_disppagenumber + 1
-            simp_linetag2(simp_prntpagenumber) = simp_forprintcounter - 1
+            simp_linetag2(simp_prntpagenumber) = simp_forprintcounter - 2
             simp_prntpagenumber = simp_prntpagenumber + 1
-            simp_linetag1(simp_prntpagenumber) = simp_forprintcounter
+            simp_linetag1(simp_prntpagenumber) = simp_forprintcounter - 1
             If simp_firsttimecheck(simp_disppagenumber - 1) <> 1 Then
                 simp_outputdisplay(simp_disppagenumber)
                 simp_firsttimecheck(simp_disppagenumber - 1) = 1

@@ -27,9 +27,9 @@ Partial Public Class Output
         ' the old one.
         If simp_dispYLOC > (dispallowedH + dispTopMarg - 15) Then
             simp_disppagenumber += 1
-            simp_linetag2(simp_prntpagenumber) = simp_forprintcounter - 1
+            simp_linetag2(simp_prntpagenumber) = simp_forprintcounter - 2
             simp_prntpagenumber += 1
-            simp_linetag1(simp_prntpagenumber) = simp_forprintcounter
+            simp_linetag1(simp_prntpagenumber) = simp_forprintcounter - 1
             ' here write the logic for next outputdisplay.
             If simp_firsttimecheck(simp_disppagenumber - 1) <> 1 Then
                 simp_outputdisplay(simp_disppagenumber)
@@ -93,9 +93,9 @@ Partial Public Class Output
 
         If simp_dispYLOC > (dispallowedH + dispTopMarg - 15) Then
             simp_disppagenumber += 1
-            simp_linetag2(simp_prntpagenumber) = simp_forprintcounter - 1
+            simp_linetag2(simp_prntpagenumber) = simp_forprintcounter - 2
             simp_prntpagenumber += 1
-            simp_linetag1(simp_prntpagenumber) = simp_forprintcounter
+            simp_linetag1(simp_prntpagenumber) = simp_forprintcounter - 1
             ' here write the logic for next outputdisplay.
             If simp_firsttimecheck(simp_disppagenumber - 1) <> 1 Then
                 simp_outputdisplay(simp_disppagenumber)
@@ -153,9 +153,9 @@ Partial Public Class Output
 
         If simp_dispYLOC > (dispallowedH + dispTopMarg - 15) Then
             simp_disppagenumber += 1
-            simp_linetag2(simp_prntpagenumber) = simp_forprintcounter - 1
+            simp_linetag2(simp_prntpagenumber) = simp_forprintcounter - 2
             simp_prntpagenumber += 1
-            simp_linetag1(simp_prntpagenumber) = simp_forprintcounter
+            simp_linetag1(simp_prntpagenumber) = simp_forprintcounter - 1
             ' here write the logic for next outputdisplay.
             If simp_firsttimecheck(simp_disppagenumber - 1) <> 1 Then
                 simp_outputdisplay(simp_disppagenumber)
@@ -199,9 +199,9 @@ Partial Public Class Output
 
         If simp_dispYLOC > (dispallowedH + dispTopMarg - 15) Then
             simp_disppagenumber += 1
-            simp_linetag2(simp_prntpagenumber) = simp_forprintcounter - 1
+            simp_linetag2(simp_prntpagenumber) = simp_forprintcounter - 2
             simp_prntpagenumber += 1
-            simp_linetag1(simp_prntpagenumber) = simp_forprintcounter
+            simp_linetag1(simp_prntpagenumber) = simp_forprintcounter - 1
             ' here write the logic for next outputdisplay.
             If simp_firsttimecheck(simp_disppagenumber - 1) <> 1 Then
                 simp_outputdisplay(simp_disppagenumber)
@@ -259,9 +259,9 @@ Partial Public Class Output
 
         If simp_dispYLOC > (dispallowedH + dispTopMarg - 15) Then
             simp_disppagenumber += 1
-            simp_linetag2(simp_prntpagenumber) = simp_forprintcounter - 1
+            simp_linetag2(simp_prntpagenumber) = simp_forprintcounter - 2
             simp_prntpagenumber += 1
-            simp_linetag1(simp_prntpagenumber) = simp_forprintcounter
+            simp_linetag1(simp_prntpagenumber) = simp_forprintcounter - 1
             ' here write the logic for next outputdisplay.
             If simp_firsttimecheck(simp_disppagenumber - 1) <> 1 Then
                 simp_outputdisplay(simp_disppagenumber)
@@ -318,9 +318,9 @@ Partial Public Class Output
 
         If simp_dispYLOC > (dispallowedH + dispTopMarg - 15) Then
             simp_disppagenumber += 1
-            simp_linetag2(simp_prntpagenumber) = simp_forprintcounter - 1
+            simp_linetag2(simp_prntpagenumber) = simp_forprintcounter - 2
             simp_prntpagenumber += 1
-            simp_linetag1(simp_prntpagenumber) = simp_forprintcounter
+            simp_linetag1(simp_prntpagenumber) = simp_forprintcounter - 1
             ' here write the logic for next outputdisplay.
             If simp_firsttimecheck(simp_disppagenumber - 1) <> 1 Then
                 simp_outputdisplay(simp_disppagenumber)

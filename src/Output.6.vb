@@ -70,12 +70,12 @@ Partial Class Output
                 poly = {topLeft, naPoint1, naPoint2}
                 g.FillPolygon(Brushes.LightGray, poly)
             Else
-                poly = {bottomLeft, bottomRight, topRight, naPoint1, naPoint2}
+                poly = {bottomLeft, bottomRight, topRight, naPoint2, naPoint1}
                 g.FillPolygon(Brushes.LightGray, poly)
             End If
         ElseIf Math.Sign(PlateCalculations.e_1) = Math.Sign(PlateCalculations.e_2) And Math.Sign(PlateCalculations.e_1) = Math.Sign(PlateCalculations.e_4) Then
             If Math.Sign(PlateCalculations.e_4) = 1 Then
-                poly = {bottomLeft, bottomRight, topLeft, naPoint1, naPoint2}
+                poly = {bottomLeft, bottomRight, naPoint1, naPoint2, topLeft}
                 g.FillPolygon(Brushes.LightGray, poly)
             Else
                 poly = {topRight, naPoint1, naPoint2}
@@ -83,7 +83,7 @@ Partial Class Output
             End If
         ElseIf Math.Sign(PlateCalculations.e_1) = Math.Sign(PlateCalculations.e_4) And Math.Sign(PlateCalculations.e_1) = Math.Sign(PlateCalculations.e_3) Then
             If Math.Sign(PlateCalculations.e_4) = 1 Then
-                poly = {bottomLeft, topRight, topLeft, naPoint1, naPoint2}
+                poly = {bottomLeft, naPoint2, naPoint1, topRight, topLeft}
                 g.FillPolygon(Brushes.LightGray, poly)
             Else
                 poly = {bottomRight, naPoint1, naPoint2}

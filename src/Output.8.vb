@@ -76,7 +76,7 @@ Partial Public Class Output
         If arrtype = "Grid" Then
             For row As Object = 1 To NROW
                 For line As Object = 1 To NCOL
-                    mainxloc = left_edge_of_model + ((line - 1) * shear_x_scaled) + (anchor_dia / 2)
+                    mainxloc = left_edge_of_model + ((line - 1) * shear_x_scaled) - (anchor_dia / 2)
                     mainyloc = top_edge_of_model - ((row - 1) * shear_y_scaled) - (anchor_dia / 2)
                     g.FillEllipse(Brushes.LightGray, mainxloc, mainyloc, anchor_dia, anchor_dia)
                     g.DrawString(anchornumber, regTBFont, Brushes.Gray, mainxloc + 10, mainyloc + 10)
@@ -118,7 +118,7 @@ Partial Public Class Output
                     ' only drawn anchors, so anchAllAnchors must list just these anchors, in this
                     ' order.
                     If line = 1 Or line = NCOL Then
-                        mainxloc = left_edge_of_model + ((line - 1) * shear_x_scaled) + (anchor_dia / 2)
+                        mainxloc = left_edge_of_model + ((line - 1) * shear_x_scaled) - (anchor_dia / 2)
                         mainyloc = top_edge_of_model - ((row - 1) * shear_y_scaled) - (anchor_dia / 2)
                         g.FillEllipse(Brushes.LightGray, mainxloc, mainyloc, anchor_dia, anchor_dia)
                         g.DrawString(anchornumber, regTBFont, Brushes.Gray, mainxloc + 10, mainyloc + 10)
@@ -142,7 +142,7 @@ Partial Public Class Output
                         Next m
                         anchornumber += 1
                     ElseIf row = 1 Or row = NROW Then
-                        mainxloc = left_edge_of_model + ((line - 1) * shear_x_scaled) + (anchor_dia / 2)
+                        mainxloc = left_edge_of_model + ((line - 1) * shear_x_scaled) - (anchor_dia / 2)
                         mainyloc = top_edge_of_model - ((row - 1) * shear_y_scaled) - (anchor_dia / 2)
                         g.FillEllipse(Brushes.LightGray, mainxloc, mainyloc, anchor_dia, anchor_dia)
                         g.DrawString(anchornumber, regTBFont, Brushes.Gray, mainxloc + 10, mainyloc + 10)

@@ -114,9 +114,9 @@ Public Module PlateCalculations
         If arrtype = "Grid" Then
             intNumberOfAnchors = NROW * NCOL
         ElseIf arrtype = "Perimeter" Then
-            ' A perimeter layout drops the (NROW-2)*(NCOL-2) interior anchors. Example: 3 rows by
-            ' 4 columns gives 12 - 1*2 = 10 anchors.
-            intNumberOfAnchors = NROW * NCOL - (NROW - 2) * (NCOL - 2)
+            ' A perimeter layout drops the (NROW-2)*(NCOL-2) interior anchors, none when a side is
+            ' 1. Example: 3 rows by 4 columns gives 12 - 1*2 = 10 anchors.
+            intNumberOfAnchors = NROW * NCOL - Math.Max(NROW - 2, 0) * Math.Max(NCOL - 2, 0)
         End If
         ' ReDim to the count makes Count one larger. Slot 0 stays empty, and every loop runs from
         ' 1 to Count - 1.

@@ -136,7 +136,7 @@ Module PublicFunctions
                 ST = Mid(line, 40, 60)
                 ' Materials in this list are replaced with ASTM A 307 Grade A before they reach
                 ' the combo box.
-                If ST = "AWS Then D1.1 Grade B" Or ST = "ASTM A 307 Grade C" Or ST = "ASTM A 354 Grade BC" Or ST = "ASTM A 354 Grade BD" Or ST = "ASTM A 449 Grade 1" Or ST = "ASTM F 1554 Grade 105" Then
+                If ST = "AWS D1.1 Grade B" Or ST = "ASTM A 307 Grade C" Or ST = "ASTM A 354 Grade BC" Or ST = "ASTM A 354 Grade BD" Or ST = "ASTM A 449 Grade 1" Or ST = "ASTM F 1554 Grade 105" Then
                     ST = "ASTM A 307 Grade A"
                     MsgBox("Anchor material updated to ASTM A 307 Grade A. Anchor Pro does not support the material listed in the input file anymore.", MsgBoxStyle.OkOnly, "Input Updated!")
                 End If
