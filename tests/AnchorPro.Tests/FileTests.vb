@@ -76,7 +76,8 @@ Public Class FileTests
                                  "NACH.  Number of Anchors =             6",
                                  "NROW.  Number of Rows =                2",
                                  "NCOL.  Number of Columnns =            3",
-                                 "SCOL.  Column Spacing =                6"})
+                                 "SCOL.  Column Spacing =                6",
+                                 "MACH.  Anchor Material =               AWS D1.1 Grade B"})
         TestUi.Answers.Enqueue(Program.ChooseFile(six))
         TestUi.Run(Sub()
                        Dim f As WindowsApplication1.Form1 = Program.Form1
@@ -87,7 +88,32 @@ Public Class FileTests
                        Assert.Equal("", f.Text10.Text)
                    End Sub)
         Assert.Contains("Maximum number of anchors allowed in this free version is 4", TestUi.Messages)
+        Assert.Contains("Anchor material updated to ASTM A 307 Grade A. Anchor Pro does not support the material listed in the input file anymore.", TestUi.Messages)
         File.Delete(six)
+    End Sub
+
+    <Fact>
+    Public Sub FilesThatCannotBeReadOrWrittenAreReported()
+        Program.Start()
+        Dim bad As String = NewFile("bad.txt")
+        Dim good As String = NewFile("good.txt")
+        File.WriteAllLines(bad, {"NACH.  Number of Anchors =             1E+30",
+                                 "NROW.  Number of Rows =                2"})
+        File.WriteAllLines(good, {"SCOL.  Column Spacing =                5"})
+        TestUi.Answers.Enqueue(Program.ChooseFile(bad))
+        TestUi.Run(Sub() Program.Form1.OpenToolStripMenuItem.PerformClick())
+        Assert.Contains(TestUi.Messages, Function(m) m.StartsWith("The input file could not be read completely: "))
+        Assert.Equal("", filepath)
+        ' The failed file is closed, so the next one opens.
+        TestUi.Answers.Enqueue(Program.ChooseFile(good))
+        TestUi.Run(Sub() Program.Form1.OpenToolStripMenuItem.PerformClick())
+        TestUi.Run(Sub() Assert.Equal("5", Program.Form1.Text10.Text))
+
+        TestUi.Answers.Enqueue(Program.ChooseFile("/proc/anchorpro.txt"))
+        TestUi.Run(Sub() Program.Form1.SaveAsToolStripMenuItem.PerformClick())
+        Assert.Contains(TestUi.Messages, Function(m) m.StartsWith("The file could not be saved: "))
+        Assert.Equal("", filepath)
+        File.Delete(bad) : File.Delete(good)
     End Sub
 
     <Fact>

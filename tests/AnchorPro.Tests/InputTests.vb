@@ -8,9 +8,12 @@ Public Class InputTests
                        Program.TypeFourAnchors("2", "1")
                        f.TabControl1.SelectedIndex = 0
                        Dim before As Image = f.PictureBox1.Image
+                       f.Text8.Focus()
                        f.Text8.Text = "4"
                        Assert.Equal("1", f.Text9.Text)
                        Assert.NotSame(before, f.PictureBox1.Image)
+                       ' The box being typed in keeps the focus, so a second digit lands there too.
+                       Assert.True(f.Text8.Focused)
 
                        f.Combo1.Text = "Bent Bar"
                        Assert.True(f.Picture2.Visible And f.Text5.Visible And Not f.Picture1.Visible)
@@ -62,6 +65,26 @@ Public Class InputTests
         Assert.Equal({"For total 4 anchors in a grid arrangement, number of rows cannot be  3",
                       "For total 4 anchors in a grid arrangement, number of columns cannot be  3",
                       "For total 9 anchors in a perimeter arrangement, number of rows cannot be  3"}, TestUi.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub PerimeterOfOneRowHoldsItsCountAndRuns()
+        Program.Start()
+        TestUi.Run(Sub()
+                       Dim f As WindowsApplication1.Form1 = Program.Form1
+                       Program.TypeFourAnchors("", "1")
+                       f.ComboBox51.Text = "Perimeter"
+                       f.Text8.Text = "1"
+                       Assert.Equal("4", f.Text9.Text)
+                       TestUi.Messages.Clear()
+                       f.Text1.Focus()
+                       f.Text10.Focus()
+                       Assert.Equal("1", f.Text8.Text)
+                       f.RunToolStripMenuItem.PerformClick()
+                       Assert.True(Program.Output.Visible, String.Join(" / ", TestUi.Messages))
+                   End Sub)
+        ' Four anchors in one row share the shear equally.
+        Assert.Contains("carries 0.25 kips which is equal to 25.00% of the total shear load.", Program.Report(False))
     End Sub
 
     <Fact>

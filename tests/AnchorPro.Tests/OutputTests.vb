@@ -71,6 +71,7 @@ Public Class OutputTests
                        Program.Form1.RunToolStripMenuItem.PerformClick()
                        Dim o As WindowsApplication1.Output = Program.Output
                        Dim pages As Integer = disppagenumber
+                       Dim printPages As Integer = prntpagenumber
                        Dim bottom As Single = dispallowedH + dispTopMarg - 15
                        ' One more line fits exactly at the bottom; the next one starts a new page.
                        dispYLOC = bottom - 20
@@ -86,6 +87,17 @@ Public Class OutputTests
                        Assert.Equal(pages + 1, disppagenumber)
                        o.CheckLine(3)
                        Assert.Equal(pages + 2, disppagenumber)
+                       ' A text that wraps past the bottom opens a print page with the new page.
+                       dispYLOC = bottom : dispXLOC = dispLeftMarg + 5
+                       o.reg(String.Join(" ", Enumerable.Repeat("anchor", 40)))
+                       Assert.Equal(pages + 3, disppagenumber)
+                       Assert.Equal(printPages + 3, prntpagenumber)
+                       ' An entry made with the cursor already past the bottom opens the next print
+                       ' page, which is where it is drawn.
+                       simp_dispYLOC = bottom + 20
+                       o.simp_regsubreg("B", "a")
+                       Dim firstEntry As Integer = CType(GetType(WindowsApplication1.Output).GetField("simp_linetag1", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(o), Integer())(simp_prntpagenumber)
+                       Assert.Equal(simp_forprintcounter - 1, firstEntry)
                        o.Close()
                    End Sub)
     End Sub

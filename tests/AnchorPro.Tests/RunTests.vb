@@ -122,6 +122,42 @@ Public Class RunTests
     End Sub
 
     <Fact>
+    Public Sub ShearBreakoutInYIsTheSameEitherWayOnASymmetricGroup()
+        Program.Start()
+        Dim strengths As New List(Of Double)
+        For Each shearY As String In {"1", "-1"}
+            TestUi.Run(Sub()
+                           Program.TypeFourAnchors("", "")
+                           Program.Form1.Text11.Text = "8" : Program.Form1.Text16.Text = "30"
+                           Program.Form1.TextBox1024.Text = shearY
+                           Program.Form1.RunToolStripMenuItem.PerformClick()
+                       End Sub)
+            strengths.Add(BvbY)
+        Next
+        Assert.True(strengths(0) > 0)
+        Assert.Equal(strengths(0), strengths(1), 3)
+    End Sub
+
+    <Fact>
+    Public Sub LoadEccentricityIsTakenFromTheAnchorGroupCentre()
+        Program.Start()
+        TestUi.Run(Sub()
+                       Dim f As WindowsApplication1.Form1 = Program.Form1
+                       Program.TypeFourAnchors("2", "")
+                       ' The plate sits 1.5 in. right of and above the 2 x 2 group's centre.
+                       f.CheckBox151.Checked = True
+                       f.TextBox151.Text = "10" : f.TextBox152.Text = "10"
+                       f.TextBox153.Text = "3.5" : f.TextBox154.Text = "0.5"
+                       f.TextBox155.Text = "0.5" : f.TextBox156.Text = "3.5"
+                       f.TextBox161.Text = "0" : f.TextBox162.Text = "0.5"
+                       f.RunToolStripMenuItem.PerformClick()
+                       f.CheckBox151.Checked = False
+                   End Sub)
+        Assert.Equal(-1.5, PRECCX, 6)
+        Assert.Equal(-1.0, PRECCY, 6)
+    End Sub
+
+    <Fact>
     Public Sub PlateSolutionAbortsWhenAnAnchorExceedsItsStrength()
         Program.Start()
         Dim shown As Boolean
