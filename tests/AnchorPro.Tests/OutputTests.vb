@@ -102,4 +102,37 @@ Public Class OutputTests
                    End Sub)
     End Sub
 
+    <Theory>
+    <InlineData("-20", "-20")>
+    <InlineData("20", "-20")>
+    <InlineData("-20", "20")>
+    Public Sub PlateDrawingShadesTheCompressedCornersWhenOneCornerLifts(ByVal momentX As String, ByVal momentY As String)
+        Program.Start()
+        TestUi.Run(Sub()
+                       Dim f As WindowsApplication1.Form1 = Program.Form1
+                       Program.TypeFourAnchors("-10", "")
+                       f.CheckBox151.Checked = True
+                       f.TextBox151.Text = "10" : f.TextBox152.Text = "10"
+                       f.TextBox153.Text = "2" : f.TextBox154.Text = "2" : f.TextBox155.Text = "2" : f.TextBox156.Text = "2"
+                       f.TextBox1015.Text = momentX : f.TextBox1017.Text = momentY
+                       f.RunToolStripMenuItem.PerformClick()
+                       f.CheckBox151.Checked = False
+                       Using page As New Bitmap(800, 300), g As Graphics = Graphics.FromImage(page)
+                           g.Clear(Color.White)
+                           dispYLOC = 0
+                           Program.Output.main_table(g)
+                           ' The square plate fills the 250 px box at (475, 25); three of its corners
+                           ' press on the masonry and only the lifted one is left white.
+                           Dim shaded As Integer = 0
+                           For x As Integer = 480 To 720 Step 4
+                               For y As Integer = 30 To 270 Step 4
+                                   If page.GetPixel(x, y).GetBrightness() < 0.9 Then shaded += 1
+                               Next
+                           Next
+                           Assert.InRange(shaded / (61 * 61), 0.7, 0.8)
+                       End Using
+                       Program.Output.Close()
+                   End Sub)
+    End Sub
+
 End Class
