@@ -38,6 +38,8 @@ Module PublicFunctions
                 If Val(Mid(line, 40, 60)) <> 0 Then
                     Form1.Text1.Text = Val(Mid(line, 40, 60))
                     nr = Val(Form1.Text1.Text)
+                    ' As Text1_Validating leaves them, so that leaving Text1 keeps the layout read.
+                    Form1.Text8.ReadOnly = (nr = 1) : Form1.Text9.ReadOnly = (nr = 1)
                 End If
                 ' Free edition only: more than 4 anchors closes the file and stops loading, so
                 ' every later line is ignored.

@@ -136,6 +136,11 @@ Public Class FileTests
         TestUi.Run(Sub()
                        Assert.Equal("5", Program.Form1.Text10.Text)
                        Assert.Equal(0, indexchange)
+                       ' Passing through the anchor count keeps the layout that was read.
+                       Program.Form1.Text1.Focus()
+                       Program.Form1.Text10.Focus()
+                       Assert.Equal("2", Program.Form1.Text8.Text)
+                       Assert.Equal("5", Program.Form1.Text10.Text)
                    End Sub)
     End Sub
 
