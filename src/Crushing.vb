@@ -23,8 +23,7 @@ Module Crushing
             If Design = "ASD" Then eq_num_mc = "8-7" Else eq_num_mc = "9-7"
         End If
 
-        ' Both start at zero because the ratio step in pass 1 skips a direction whose strength is
-        ' still zero.
+        ' Both start at zero, and pass 1 computes them for each loaded direction.
         BvcX = 0 : BvcY = 0   
         Output.CheckLine(3)
         Output.bold(ShSecNum & ". MASONRY CRUSHING STRENGTH IN SHEAR,")

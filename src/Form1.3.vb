@@ -19,7 +19,7 @@ Partial Public Class Form1
             dirpath = Path.GetDirectoryName(filepath)
             filename = Path.GetFileName(filepath)
             openfile(3)
-            ' A file that fails part way is closed and named, and a plain Save then asks for a
+            ' A file that fails part way is closed and reported, and a plain Save then asks for a
             ' name rather than writing over it.
             If Err.Number <> 0 Then MsgBox("The input file could not be read completely: " & Err.Description) : FileClose(3) : filepath = ""
 
