@@ -434,7 +434,7 @@ Partial Public Class Form1
         WaitForm.Show()
         WaitForm.Refresh()
         CompAbort = False
-        TestingIteration_2()
+        BasePlateIteration()
         If CompAbort Then
             WaitForm.Close()
             Exit Sub

@@ -3,17 +3,17 @@ Partial Class Output
 
     ''' <summary>
     ''' Draws the plate plan on the right and the anchor-force table on the left. Both start at the
-    ''' current Module1.dispYLOC, which is then advanced past whichever of the two ends lower, so
+    ''' current SharedValues.dispYLOC, which is then advanced past whichever of the two ends lower, so
     ''' later output follows both.
     ''' </summary>
     Public Sub main_table(ByRef g As Graphics)
         Dim boxWidth As Single = 250
         Dim boxHeight As Single = 250
         Dim boxLeft As Single = 475
-        Dim boxTop As Single = Module1.dispYLOC + 25
+        Dim boxTop As Single = SharedValues.dispYLOC + 25
         Dim anchorDia As Single = 15
-        Dim plateWidth As Single = CSng(Module1.PLX)
-        Dim plateHeight As Single = CSng(Module1.PLY)
+        Dim plateWidth As Single = CSng(SharedValues.PLX)
+        Dim plateHeight As Single = CSng(SharedValues.PLY)
         ' Fit the plate into the 250 x 250 box keeping its proportions, and centre it along the
         ' axis with room to spare. Example: a 20 x 10 in plate gives scale 12.5, a 250 x 125
         ' drawing and plateTop = boxTop + 62.5.
@@ -34,13 +34,13 @@ Partial Class Output
             plateTop = boxTop
         End If
         Dim drawWidth As Single = plateWidth * scale
-        Dim spacingX As Single = CSng(Module1.SX * scale)
-        Dim edgeLeft As Single = CSng(Module1.LbeL * scale)
-        Dim plcLeft As Single = CSng(Module1.PLCLEFT * scale)
+        Dim spacingX As Single = CSng(SharedValues.SX * scale)
+        Dim edgeLeft As Single = CSng(SharedValues.LbeL * scale)
+        Dim plcLeft As Single = CSng(SharedValues.PLCLEFT * scale)
         Dim drawHeight As Single = plateHeight * scale
-        Dim spacingY As Single = CSng(Module1.SY * scale)
-        Dim edgeBottom As Single = CSng(Module1.LbeB * scale)
-        Dim plcBottom As Single = CSng(Module1.PLCBOTTOM * scale)
+        Dim spacingY As Single = CSng(SharedValues.SY * scale)
+        Dim edgeBottom As Single = CSng(SharedValues.LbeB * scale)
+        Dim plcBottom As Single = CSng(SharedValues.PLCBOTTOM * scale)
         ' Screen Y grows downward, so the first anchor is placed up from the plate's bottom edge
         ' and anchor 1 is the bottom-left one.
         Dim firstAnchorX As Single = plateLeft + (edgeLeft - plcLeft)
@@ -118,9 +118,9 @@ Partial Class Output
         Dim anchorX, anchorY, originX, originY, lineX1, lineY1, lineX2, lineY2, labelX, labelY, tensionX, tensionY As Single
         ' Anchors are numbered row by row from the bottom, left to right within a row. The table
         ' rows below use the same numbers.
-        If Module1.arrtype = "Grid" Then
-            For row As Object = 1 To Module1.NROW
-                For col As Object = 1 To Module1.NCOL
+        If SharedValues.arrtype = "Grid" Then
+            For row As Object = 1 To SharedValues.NROW
+                For col As Object = 1 To SharedValues.NCOL
                     anchorX = CSng(firstAnchorX + (col - 1) * spacingX - anchorDia / 2)
                     anchorY = CSng(firstAnchorY - (row - 1) * spacingY - anchorDia / 2)
                     g.FillEllipse(Brushes.Black, anchorX, anchorY, anchorDia, anchorDia)
@@ -128,19 +128,19 @@ Partial Class Output
                     anchorNum += 1
                 Next
             Next
-        ElseIf Module1.arrtype = "Perimeter" Then
-            For row As Object = 1 To Module1.NROW
-                For col As Object = 1 To Module1.NCOL
+        ElseIf SharedValues.arrtype = "Perimeter" Then
+            For row As Object = 1 To SharedValues.NROW
+                For col As Object = 1 To SharedValues.NCOL
                     ' Only the first and last columns and the first and last rows get an anchor.
                     ' Interior positions are skipped without taking a number, so a 3 x 3 perimeter
                     ' gives anchors 1 to 8.
-                    If col = 1 Or col = Module1.NCOL Then
+                    If col = 1 Or col = SharedValues.NCOL Then
                         anchorX = CSng(firstAnchorX + (col - 1) * spacingX - anchorDia / 2)
                         anchorY = CSng(firstAnchorY - (row - 1) * spacingY - anchorDia / 2)
                         g.FillEllipse(Brushes.Black, anchorX, anchorY, anchorDia, anchorDia)
                         g.DrawString(CStr(anchorNum), regTBFont, Brushes.Black, anchorX + 10, anchorY + 10)
                         anchorNum += 1
-                    ElseIf row = 1 Or row = Module1.NROW Then
+                    ElseIf row = 1 Or row = SharedValues.NROW Then
                         anchorX = CSng(firstAnchorX + (col - 1) * spacingX - anchorDia / 2)
                         anchorY = CSng(firstAnchorY - (row - 1) * spacingY - anchorDia / 2)
                         g.FillEllipse(Brushes.Black, anchorX, anchorY, anchorDia, anchorDia)
@@ -176,47 +176,47 @@ Partial Class Output
         tensionY = CSng(-PlateCalculations.final_T_ey * scale + originY)
         g.FillEllipse(Brushes.DimGray, tensionX - 5, tensionY - 5, 10, 10)
         g.DrawEllipse(grayPen, tensionX - 15, tensionY - 15, 30, 30)
-        g.DrawString("ANCHOR FORCES (kips)", regFont_BL, blackBrush, Module1.dispLeftMarg, Module1.dispYLOC)
-        Module1.dispYLOC += 25
-        g.DrawString("Anchor", regTBFont, blackBrush, Module1.dispLeftMarg + 15, Module1.dispYLOC)
-        g.DrawString("Tension", regTBFont, blackBrush, Module1.dispLeftMarg + 90, Module1.dispYLOC)
-        g.DrawString("Shear x", regTBFont, blackBrush, Module1.dispLeftMarg + 190, Module1.dispYLOC)
-        g.DrawString("Shear y", regTBFont, blackBrush, Module1.dispLeftMarg + 290, Module1.dispYLOC)
-        Module1.dispYLOC += 20
-        g.DrawLine(TablePen2, Module1.dispLeftMarg + 10, Module1.dispYLOC, Module1.dispLeftMarg + 360, Module1.dispYLOC)
-        Module1.dispYLOC += 5
+        g.DrawString("ANCHOR FORCES (kips)", regFont_BL, blackBrush, SharedValues.dispLeftMarg, SharedValues.dispYLOC)
+        SharedValues.dispYLOC += 25
+        g.DrawString("Anchor", regTBFont, blackBrush, SharedValues.dispLeftMarg + 15, SharedValues.dispYLOC)
+        g.DrawString("Tension", regTBFont, blackBrush, SharedValues.dispLeftMarg + 90, SharedValues.dispYLOC)
+        g.DrawString("Shear x", regTBFont, blackBrush, SharedValues.dispLeftMarg + 190, SharedValues.dispYLOC)
+        g.DrawString("Shear y", regTBFont, blackBrush, SharedValues.dispLeftMarg + 290, SharedValues.dispYLOC)
+        SharedValues.dispYLOC += 20
+        g.DrawLine(TablePen2, SharedValues.dispLeftMarg + 10, SharedValues.dispYLOC, SharedValues.dispLeftMarg + 360, SharedValues.dispYLOC)
+        SharedValues.dispYLOC += 5
         ' Rows start at index 1, so element 0 of anchAllAnchors is never listed.
         For anchorIdx As Integer = 1 To PlateCalculations.anchAllAnchors.Count() - 1
-            g.DrawString(CStr(anchorIdx), regTBFont, blackBrush, Module1.dispLeftMarg + 30, Module1.dispYLOC)
+            g.DrawString(CStr(anchorIdx), regTBFont, blackBrush, SharedValues.dispLeftMarg + 30, SharedValues.dispYLOC)
             If PlateCalculations.anchAllAnchors(anchorIdx).intension Then
                 ' T is negated and divided by 1000 for the kips column; for example, T = -2500
                 ' prints 2.50. Anchors not in tension print 0.00.
-                g.DrawString(Format(-PlateCalculations.anchAllAnchors(anchorIdx).T / 1000, "####0.00"), regTB2Font, blackBrush, Module1.dispLeftMarg + 95, Module1.dispYLOC)
+                g.DrawString(Format(-PlateCalculations.anchAllAnchors(anchorIdx).T / 1000, "####0.00"), regTB2Font, blackBrush, SharedValues.dispLeftMarg + 95, SharedValues.dispYLOC)
             Else
-                g.DrawString("0.00", regTB2Font, blackBrush, Module1.dispLeftMarg + 95, Module1.dispYLOC)
+                g.DrawString("0.00", regTB2Font, blackBrush, SharedValues.dispLeftMarg + 95, SharedValues.dispYLOC)
             End If
-            If Module1.ifshearx Then
-                g.DrawString(Format(PlateCalculations.anchAllAnchors(anchorIdx).V_x, "####0.00"), regTB2Font, blackBrush, Module1.dispLeftMarg + 200, Module1.dispYLOC)
+            If SharedValues.ifshearx Then
+                g.DrawString(Format(PlateCalculations.anchAllAnchors(anchorIdx).V_x, "####0.00"), regTB2Font, blackBrush, SharedValues.dispLeftMarg + 200, SharedValues.dispYLOC)
             Else
-                g.DrawString("0.00", regTB2Font, blackBrush, Module1.dispLeftMarg + 200, Module1.dispYLOC)
+                g.DrawString("0.00", regTB2Font, blackBrush, SharedValues.dispLeftMarg + 200, SharedValues.dispYLOC)
             End If
-            If Module1.ifsheary Then
-                g.DrawString(Format(PlateCalculations.anchAllAnchors(anchorIdx).V_y, "####0.00"), regTB2Font, blackBrush, Module1.dispLeftMarg + 300, Module1.dispYLOC)
+            If SharedValues.ifsheary Then
+                g.DrawString(Format(PlateCalculations.anchAllAnchors(anchorIdx).V_y, "####0.00"), regTB2Font, blackBrush, SharedValues.dispLeftMarg + 300, SharedValues.dispYLOC)
             Else
-                g.DrawString("0.00", regTB2Font, blackBrush, Module1.dispLeftMarg + 300, Module1.dispYLOC)
+                g.DrawString("0.00", regTB2Font, blackBrush, SharedValues.dispLeftMarg + 300, SharedValues.dispYLOC)
             End If
-            Module1.dispYLOC += 20
+            SharedValues.dispYLOC += 20
         Next
-        g.DrawLine(TablePen2, Module1.dispLeftMarg + 10, Module1.dispYLOC, Module1.dispLeftMarg + 360, Module1.dispYLOC)
-        Module1.dispYLOC += 5
-        g.DrawString("Resulting tension force = " & Format(-PlateCalculations.T_anchors, "####0.00") & " kips acting at (" & Format(PlateCalculations.final_T_ex, "####0.00") & " , " & Format(PlateCalculations.final_T_ey, "####0.00") & ") in.", regTBFont, blackBrush, Module1.dispLeftMarg + 15, Module1.dispYLOC)
-        Module1.dispYLOC += 20
-        g.DrawString("from the centroid of the tension anchors.", regTBFont, blackBrush, Module1.dispLeftMarg + 15, Module1.dispYLOC)
-        Module1.dispYLOC += 20
-        g.DrawLine(TablePen2, Module1.dispLeftMarg + 10, Module1.dispYLOC, Module1.dispLeftMarg + 360, Module1.dispYLOC)
-        Module1.dispYLOC += 5
+        g.DrawLine(TablePen2, SharedValues.dispLeftMarg + 10, SharedValues.dispYLOC, SharedValues.dispLeftMarg + 360, SharedValues.dispYLOC)
+        SharedValues.dispYLOC += 5
+        g.DrawString("Resulting tension force = " & Format(-PlateCalculations.T_anchors, "####0.00") & " kips acting at (" & Format(PlateCalculations.final_T_ex, "####0.00") & " , " & Format(PlateCalculations.final_T_ey, "####0.00") & ") in.", regTBFont, blackBrush, SharedValues.dispLeftMarg + 15, SharedValues.dispYLOC)
+        SharedValues.dispYLOC += 20
+        g.DrawString("from the centroid of the tension anchors.", regTBFont, blackBrush, SharedValues.dispLeftMarg + 15, SharedValues.dispYLOC)
+        SharedValues.dispYLOC += 20
+        g.DrawLine(TablePen2, SharedValues.dispLeftMarg + 10, SharedValues.dispYLOC, SharedValues.dispLeftMarg + 360, SharedValues.dispYLOC)
+        SharedValues.dispYLOC += 5
         ' If the table ended above the bottom of the plate drawing, move the cursor down to it so
         ' the following output does not overlap the drawing.
-        If Module1.dispYLOC < plateTop + drawHeight Then Module1.dispYLOC = CInt(plateTop + drawHeight)
+        If SharedValues.dispYLOC < plateTop + drawHeight Then SharedValues.dispYLOC = CInt(plateTop + drawHeight)
     End Sub
 End Class

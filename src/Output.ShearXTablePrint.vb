@@ -45,13 +45,13 @@ Partial Public Class Output
         End If
 
         Dim NewWidth As Single = plOrgWidth * Ratio
-        Dim SX As Single = CSng(Module1.SX * Ratio)
-        Dim LbeL As Single = CSng(Module1.LbeL * Ratio)
-        Dim PLCLEFT As Single = Module1.PLCLEFT * Ratio
+        Dim SX As Single = CSng(SharedValues.SX * Ratio)
+        Dim LbeL As Single = CSng(SharedValues.LbeL * Ratio)
+        Dim PLCLEFT As Single = SharedValues.PLCLEFT * Ratio
         Dim NewHeight As Single = plOrgHeight * Ratio
-        Dim SY As Single = CSng(Module1.SY * Ratio)
-        Dim LbeB As Single = CSng(Module1.LbeB * Ratio)
-        Dim PLCBOTTOM As Single = Module1.PLCBOTTOM * Ratio
+        Dim SY As Single = CSng(SharedValues.SY * Ratio)
+        Dim LbeB As Single = CSng(SharedValues.LbeB * Ratio)
+        Dim PLCBOTTOM As Single = SharedValues.PLCBOTTOM * Ratio
         Dim locx As Single = NewX + (LbeL - PLCLEFT)
         ' Screen y grows downward, so the first anchor row is placed up from the plate's bottom
         ' edge and later rows step upward by SY.

@@ -11,8 +11,8 @@ Partial Public Class Output
         Dim shN2lx As Single = 275, shG2Y As Single = dispYLOC + 25
         Dim dia2 As Single = 15
         Dim scalar_x2 As Single, scalar_y2 As Single
-        Dim PLX As Single = CSng(Module1.PLX)
-        Dim PLY As Single = CSng(Module1.PLY)
+        Dim PLX As Single = CSng(SharedValues.PLX)
+        Dim PLY As Single = CSng(SharedValues.PLY)
         Dim fltOXrng As Single, fltOYrng As Single
         Dim ix As Single, iy As Single, r2y As Single
         Dim sx2y As Single, lbel2 As Single, pxmin As Single

@@ -1,5 +1,5 @@
 Imports System.Drawing.Printing
-Imports WindowsApplication1.Module1
+Imports WindowsApplication1.SharedValues
 
 Partial Public Class Output
     Inherits System.Windows.Forms.Form

@@ -96,20 +96,17 @@ Public Module PlateCalculations
     ''' module globals with the neutral axis, tension resultant, anchor shears, Apt and NinT. It
     ''' returns early with CompAbort set if the masonry crushes or an anchor exceeds Fy.
     ''' </summary>
-    Public Sub TestingIteration_2()
-        'this procedure is used to test the iteration process.
+    Public Sub BasePlateIteration()
 
         Dim intNumberOfAnchors As Integer
         Dim PLY As Double
         Dim PLX As Double
 
         'copied the proc below from Module_ACI
-        PLX = Module1.PLX
-        PLY = Module1.PLY
+        PLX = SharedValues.PLX
+        PLY = SharedValues.PLY
         Dim stlSteel_1 As strSteel
         stlSteel_1.Fy = Fy
-        ' This must match the 29000000 used in the anchor limit checks of the BasePlate_*
-        ' functions.
         stlSteel_1.Es = 2.9 * 10 ^ 7
         If arrtype = "Grid" Then
             intNumberOfAnchors = NROW * NCOL
@@ -126,7 +123,7 @@ Public Module PlateCalculations
             Dim intRow As Integer
             Dim intCol As Integer
             ' Anchors are stored row by row with x and y increasing, so anchor 1 is lowest-left
-            ' and the last is highest-right while SX and SY are not negative. calcualte_A_pt
+            ' and the last is highest-right while SX and SY are not negative. calculate_A_pt
             ' depends on that order for its box.
             For intRow = 1 To NROW
                 For intCol = 1 To NCOL
@@ -174,12 +171,12 @@ Public Module PlateCalculations
         avgx = Math.Round(sumx / (anchAllAnchors.Count - 1), 2)
         avgy = Math.Round(sumy / (anchAllAnchors.Count - 1), 2)
 
-        Dim strConcrete As strConcrete
-        strConcrete.fp_c = Fm
+        Dim cncConcrete As strConcrete
+        cncConcrete.fp_c = Fm
         ' Peak and ultimate strain are equal, and Concrete_fc_from_ec hard-codes the same 1/900,
         ' so a change to one needs the same change in the other.
-        strConcrete.e_c0 = 1 / 900
-        strConcrete.e_cu = 1 / 900
+        cncConcrete.e_c0 = 1 / 900
+        cncConcrete.e_cu = 1 / 900
 
         Dim e_1new, e_2new, e_3new As Double
         e_1 = 0
@@ -195,8 +192,8 @@ Public Module PlateCalculations
         Dim P_0 As Double = -Puz
         Dim Mox As Double = Mux + P_0 * (PRECCY - avgy)
         Dim Moy As Double = Muy + P_0 * (PRECCX - avgx)
-        Dim Pux As Double = Module1.Pux
-        Dim Puy As Double = Module1.Puy
+        Dim Pux As Double = SharedValues.Pux
+        Dim Puy As Double = SharedValues.Puy
         Dim Moz As Double
 
         ' When N > 1, the offset of the shears from the centroid adds torsion. Otherwise Moz is 0
@@ -208,7 +205,7 @@ Public Module PlateCalculations
         End If
 
         ' PLY is passed as N and PLX as B. Throughout the solver, y runs over N and x over B.
-        Find_e1_e2_e3(PLY, PLX, P_0, Mox, Moy, strConcrete, anchAllAnchors, stlSteel_1, e_1, e_2, e_3, e_4, A_factor, B_factor, D_factor)
+        Find_e1_e2_e3(PLY, PLX, P_0, Mox, Moy, cncConcrete, anchAllAnchors, stlSteel_1, e_1, e_2, e_3, e_4, A_factor, B_factor, D_factor)
         If CompAbort = True Then Exit Sub
         Determine_NA(PLY, PLX, e_1, e_2, e_3, e_4, A_factor, B_factor, D_factor, NA_x1, NA_y1, NA_x2, NA_y2)
 
@@ -222,7 +219,7 @@ Public Module PlateCalculations
         ' This must follow Final_ex_ey, because it resets final_T_ex and final_T_ey to 0 when no
         ' anchor is in tension. Final_ex_ey itself relies on the T and intension left by the last
         ' BasePlate_C call.
-        calcualte_A_pt()
+        calculate_A_pt()
 
         NinT = 0
         For i As Integer = 1 To anchAllAnchors.Count - 1
@@ -309,9 +306,7 @@ Public Module PlateCalculations
             ' force and any tension T is negative. Masonry compression is positive, so the
             ' returned sum is the net compression.
             stress = Math.Min(z_plane(e_1, e_2, e_3, x_1, y_1, x_2, y_2, x_3, y_3, anchAnchors(intAnchor).x, anchAnchors(intAnchor).y), 0)
-            ' The abort limit uses the literal 29000000, the Es value set in TestingIteration_2,
-            ' rather than stlSteel.Es, so the two must change together.
-            If Math.Abs(stress * 29000000.0#) > Fy Then
+            If Math.Abs(stress * stlSteelMaterial.Es) > Fy Then
                 MessageBox.Show("Tension in one (or more) of the anchors exceeds the anchor tensile strength. Computation aborted!")
                 CompAbort = True
                 Exit Function
@@ -372,7 +367,7 @@ Public Module PlateCalculations
         toti = 0
         For intAnchor = 1 To anchAnchors.Count - 1
             stress = Math.Min(z_plane(e_1, e_2, e_3, x_1, y_1, x_2, y_2, x_3, y_3, anchAnchors(intAnchor).x, anchAnchors(intAnchor).y), 0)
-            If Math.Abs(stress * 29000000.0#) > Fy Then
+            If Math.Abs(stress * stlSteelMaterial.Es) > Fy Then
                 MessageBox.Show("Tension in one (or more) of the anchors exceeds the anchor tensile strength. Computation aborted!")
                 CompAbort = True
                 Exit Function
@@ -425,7 +420,7 @@ Public Module PlateCalculations
         toti = 0
         For intAnchor = 1 To anchAnchors.Count - 1
             stress = Math.Min(z_plane(e_1, e_2, e_3, x_1, y_1, x_2, y_2, x_3, y_3, anchAnchors(intAnchor).x, anchAnchors(intAnchor).y), 0)
-            If Math.Abs(stress * 29000000.0#) > Fy Then
+            If Math.Abs(stress * stlSteelMaterial.Es) > Fy Then
                 MessageBox.Show("Tension in one (or more) of the anchors exceeds the anchor tensile strength. Computation aborted!")
                 CompAbort = True
                 Exit Function
@@ -991,7 +986,7 @@ Public Module PlateCalculations
             End If
         Next intAnchor
         ' With no anchor in tension, intCount is 0 and these Double divisions give NaN.
-        ' calcualte_A_pt later resets final_T_ex and final_T_ey to 0, but final_anc_ex and
+        ' calculate_A_pt later resets final_T_ex and final_T_ey to 0, but final_anc_ex and
         ' final_anc_ey stay NaN.
         final_anc_ex = sumx / intCount
         final_anc_ey = sumy / intCount
@@ -1155,7 +1150,7 @@ Public Module PlateCalculations
     ''' of circles of radius Lb around the tension anchors, clipped to that box and counted on a
     ''' 0.05 grid.
     ''' </summary>
-    Public Sub calcualte_A_pt()
+    Public Sub calculate_A_pt()
         Dim STP_INCR As Single = 0.05
         Dim STP_LEN As Single = STP_INCR
         ' The box extends past the first and last anchors by Lb or the edge distance, whichever is

@@ -1,5 +1,5 @@
 Imports System.IO
-Imports WindowsApplication1.Module1
+Imports WindowsApplication1.SharedValues
 
 Public Class FileTests
 

@@ -70,12 +70,12 @@ Public Class HelpTests
                        Program.TypeFourAnchors("2", "1")
                        Program.Form1.RunToolStripMenuItem.PerformClick()
                        Dim o As WindowsApplication1.Output = Program.Output
-                       Dim pages As Integer = WindowsApplication1.Module1.prntpagenumber
+                       Dim pages As Integer = WindowsApplication1.SharedValues.prntpagenumber
                        Assert.True(pages > 2)
                        Assert.Equal(pages, PrintPages(o, False, 1, pages).Length)
                        Assert.Equal(2, PrintPages(o, False, 2, 3).Length)
-                       Dim simple As PreviewPageInfo() = PrintPages(o, True, 1, WindowsApplication1.Module1.simp_prntpagenumber)
-                       Assert.Equal(WindowsApplication1.Module1.simp_prntpagenumber, simple.Length)
+                       Dim simple As PreviewPageInfo() = PrintPages(o, True, 1, WindowsApplication1.SharedValues.simp_prntpagenumber)
+                       Assert.Equal(WindowsApplication1.SharedValues.simp_prntpagenumber, simple.Length)
                        Dim page As Bitmap = CType(simple(0).Image, Bitmap)
                        Dim ink As Integer = 0
                        For y As Integer = 0 To page.Height - 1 Step 7

@@ -1,4 +1,4 @@
-Imports WindowsApplication1.Module1
+Imports WindowsApplication1.SharedValues
 
 Public Class OutputTests
 

@@ -73,9 +73,9 @@ Public Module Program
     ''' <summary>The simplified (simp = True) or detailed report's stored lines, one string.</summary>
     Public Function Report(ByVal simp As Boolean) As String
         Dim lines As New System.Text.StringBuilder()
-        Dim count As Integer = If(simp, WindowsApplication1.Module1.simp_forprintcounter, WindowsApplication1.Module1.forprintcounter)
+        Dim count As Integer = If(simp, WindowsApplication1.SharedValues.simp_forprintcounter, WindowsApplication1.SharedValues.forprintcounter)
         For i As Integer = 0 To count - 1
-            lines.Append(If(simp, WindowsApplication1.Module1.simp_forprint(i, 1), WindowsApplication1.Module1.forprint(i, 1))).Append("|")
+            lines.Append(If(simp, WindowsApplication1.SharedValues.simp_forprint(i, 1), WindowsApplication1.SharedValues.forprint(i, 1))).Append("|")
         Next
         Return lines.ToString()
     End Function

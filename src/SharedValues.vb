@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Values shared by the input form, the calculation modules and the output window.
 ''' </summary>
-Module Module1
+Module SharedValues
 
     ' Licence state and the window title that the free-edition checks compare against.
     Public Title As String

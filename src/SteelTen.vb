@@ -1,6 +1,6 @@
 Imports System.Math
 
-Module Module2
+Module SteelTen
     ''' <summary>
     ''' Reports the steel tension strength of one anchor and of the whole group. It records steel as
     ''' the governing tension mode when the group value is not larger than the one already in
