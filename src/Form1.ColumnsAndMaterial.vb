@@ -11,7 +11,7 @@ Partial Public Class Form1
         ' below from dividing by zero.
         If Val(Text9.Text) = 0 Then
             Text9.Text = ""
-            GoTo 5669
+            GoTo ColumnLocks
         End If
 
         If ComboBox51.Text = "Perimeter" Then
@@ -19,15 +19,15 @@ Partial Public Class Form1
             ' With 1 or 2 columns, or with columns equal to the total or half of it, a perimeter
             ' has the same count as a grid, so the grid division below is used.
             If Val(Text9.Text) = 1 Or Val(Text9.Text) = 2 Or Val(Text9.Text) = Val(Text1.Text) Or Val(Text9.Text) = Val(Text1.Text) / 2 Then
-                GoTo hsk27
+                GoTo GridCount
             End If
 
             ' A perimeter of x columns and y rows holds 2x + 2y - 4 anchors, so y = (total - 2x +
             ' 4) / 2, never below 2. For 12 anchors and 4 columns, y = (12 - 8 + 4) / 2 = 4.
             ' Assigning to Integer rounds any fraction, so the next check rejects column counts
             ' that do not fit.
-            Dim y1 As Integer = Max(2, ((Val(Text1.Text) - 2 * Val(Text9.Text) + 4) / 2))
-            If (2 * Val(Text9.Text) + 2 * y1 - 4) <> Val(Text1.Text) Then
+            Dim rows As Integer = Max(2, ((Val(Text1.Text) - 2 * Val(Text9.Text) + 4) / 2))
+            If (2 * Val(Text9.Text) + 2 * rows - 4) <> Val(Text1.Text) Then
 
 
                 MsgBox("For total " + Text1.Text + " anchors in a perimeter arrangement, number of columns cannot be  " + Text9.Text)
@@ -35,19 +35,19 @@ Partial Public Class Form1
 
             End If
 
-            If (2 * Val(Text9.Text) + 2 * y1 - 4) = Val(Text1.Text) Then
-                Text8.Text = y1
+            If (2 * Val(Text9.Text) + 2 * rows - 4) = Val(Text1.Text) Then
+                Text8.Text = rows
             End If
 
-            GoTo hsk28
-hsk27:
+            GoTo CountChecked
+GridCount:
 
 
             ' Integer assignment rounds the quotient. For 10 anchors and 3 columns, 10 / 3 rounds
             ' to 3, and 3 * 3 = 9 is not 10, so 3 columns is rejected.
-            y1 = Val(Text1.Text) / Val(Text9.Text)
+            rows = Val(Text1.Text) / Val(Text9.Text)
 
-            If Val(Text9.Text) * y1 <> Val(Text1.Text) Then
+            If Val(Text9.Text) * rows <> Val(Text1.Text) Then
 
 
                 MsgBox("For total " + Text1.Text + " anchors in a grid arrangement, number of columns cannot be  " + Text9.Text)
@@ -56,14 +56,14 @@ hsk27:
             End If
 
 
-            If Val(Text9.Text) * y1 = Val(Text1.Text) Then
-                Text8.Text = y1
+            If Val(Text9.Text) * rows = Val(Text1.Text) Then
+                Text8.Text = rows
             End If
-hsk28:
+CountChecked:
         Else
-            Dim y1 As Integer = Val(Text1.Text) / Val(Text9.Text)
+            Dim rows As Integer = Val(Text1.Text) / Val(Text9.Text)
 
-            If Val(Text9.Text) * y1 <> Val(Text1.Text) Then
+            If Val(Text9.Text) * rows <> Val(Text1.Text) Then
 
 
                 MsgBox("For total " + Text1.Text + " anchors in a grid arrangement, number of columns cannot be  " + Text9.Text)
@@ -72,17 +72,17 @@ hsk28:
             End If
 
 
-            If Val(Text9.Text) * y1 = Val(Text1.Text) Then
-                Text8.Text = y1
+            If Val(Text9.Text) * rows = Val(Text1.Text) Then
+                Text8.Text = rows
             End If
         End If
 
-5669:
+ColumnLocks:
         ' A single column fixes Text10 at 0 and locks it.
         If Val(Text9.Text) = 1 Then
             Text10.Text = 0
             Text10.ReadOnly = True
-            TextBox161.Text = 0 & "." & 0
+            TextBox161.Text = "0.0"
             TextBox161.Enabled = False
             ' Focus moves on only when the count was not typed in the rows or columns box,
             ' so that a count of more than one digit is not cut off.

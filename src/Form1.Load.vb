@@ -208,40 +208,24 @@ Partial Public Class Form1
         Dim drawFontBold As New Font("Microsoft Sans Serif", 10, FontStyle.Bold)
         Dim drawFontBoldSmall As New Font("Microsoft Sans Serif", 8, FontStyle.Bold)
         Dim drawFontBoldLarge As New Font("Microsoft Sans Serif", 11, FontStyle.Bold)
-        Dim drawString As String = "ℓ"
         ' Set the location for displaying the text.
-        g.DrawString(drawString, drawFontBold, Brushes.Black, 5 * dpiRATIO, 396 * dpiRATIO)
-        drawString = "be  L"
-        g.DrawString(drawString, drawFontBoldSmall, Brushes.Black, 11 * dpiRATIO, 404 * dpiRATIO)
-        drawString = ","
-        g.DrawString(drawString, drawFontBoldLarge, Brushes.Black, 25 * dpiRATIO, 399 * dpiRATIO)
-        drawString = "s"
-        g.DrawString(drawString, drawFontBold, Brushes.Black, 91 * dpiRATIO, 396 * dpiRATIO)
-        drawString = "x"
-        g.DrawString(drawString, drawFontBoldSmall, Brushes.Black, 100 * dpiRATIO, 401 * dpiRATIO)
-        drawString = "ℓ"
-        g.DrawString(drawString, drawFontBold, Brushes.Black, 160 * dpiRATIO, 396 * dpiRATIO)
-        drawString = "be  R"
-        g.DrawString(drawString, drawFontBoldSmall, Brushes.Black, 166 * dpiRATIO, 404 * dpiRATIO)
-        drawString = ","
-        g.DrawString(drawString, drawFontBoldLarge, Brushes.Black, 180 * dpiRATIO, 399 * dpiRATIO)
+        g.DrawString("ℓ", drawFontBold, Brushes.Black, 5 * dpiRATIO, 396 * dpiRATIO)
+        g.DrawString("be  L", drawFontBoldSmall, Brushes.Black, 11 * dpiRATIO, 404 * dpiRATIO)
+        g.DrawString(",", drawFontBoldLarge, Brushes.Black, 25 * dpiRATIO, 399 * dpiRATIO)
+        g.DrawString("s", drawFontBold, Brushes.Black, 91 * dpiRATIO, 396 * dpiRATIO)
+        g.DrawString("x", drawFontBoldSmall, Brushes.Black, 100 * dpiRATIO, 401 * dpiRATIO)
+        g.DrawString("ℓ", drawFontBold, Brushes.Black, 160 * dpiRATIO, 396 * dpiRATIO)
+        g.DrawString("be  R", drawFontBoldSmall, Brushes.Black, 166 * dpiRATIO, 404 * dpiRATIO)
+        g.DrawString(",", drawFontBoldLarge, Brushes.Black, 180 * dpiRATIO, 399 * dpiRATIO)
 
-        drawString = "ℓ"
-        g.DrawString(drawString, drawFontBold, Brushes.Black, 270 * dpiRATIO, 396 * dpiRATIO)
-        drawString = "be  T"
-        g.DrawString(drawString, drawFontBoldSmall, Brushes.Black, 276 * dpiRATIO, 404 * dpiRATIO)
-        drawString = ","
-        g.DrawString(drawString, drawFontBoldLarge, Brushes.Black, 290 * dpiRATIO, 399 * dpiRATIO)
-        drawString = "s"
-        g.DrawString(drawString, drawFontBold, Brushes.Black, 358 * dpiRATIO, 396 * dpiRATIO)
-        drawString = "y"
-        g.DrawString(drawString, drawFontBoldSmall, Brushes.Black, 367 * dpiRATIO, 401 * dpiRATIO)
-        drawString = "ℓ"
-        g.DrawString(drawString, drawFontBold, Brushes.Black, 427 * dpiRATIO, 396 * dpiRATIO)
-        drawString = "be  B"
-        g.DrawString(drawString, drawFontBoldSmall, Brushes.Black, 433 * dpiRATIO, 404 * dpiRATIO)
-        drawString = ","
-        g.DrawString(drawString, drawFontBoldLarge, Brushes.Black, 447 * dpiRATIO, 399 * dpiRATIO)
+        g.DrawString("ℓ", drawFontBold, Brushes.Black, 270 * dpiRATIO, 396 * dpiRATIO)
+        g.DrawString("be  T", drawFontBoldSmall, Brushes.Black, 276 * dpiRATIO, 404 * dpiRATIO)
+        g.DrawString(",", drawFontBoldLarge, Brushes.Black, 290 * dpiRATIO, 399 * dpiRATIO)
+        g.DrawString("s", drawFontBold, Brushes.Black, 358 * dpiRATIO, 396 * dpiRATIO)
+        g.DrawString("y", drawFontBoldSmall, Brushes.Black, 367 * dpiRATIO, 401 * dpiRATIO)
+        g.DrawString("ℓ", drawFontBold, Brushes.Black, 427 * dpiRATIO, 396 * dpiRATIO)
+        g.DrawString("be  B", drawFontBoldSmall, Brushes.Black, 433 * dpiRATIO, 404 * dpiRATIO)
+        g.DrawString(",", drawFontBoldLarge, Brushes.Black, 447 * dpiRATIO, 399 * dpiRATIO)
         drawFontBold.Dispose() : drawFontBoldSmall.Dispose() : drawFontBoldLarge.Dispose()
 
     End Sub

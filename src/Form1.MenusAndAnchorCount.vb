@@ -413,7 +413,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub Text8_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text8.TextChanged
-        Dim total, x As Integer
+        Dim columns As Integer
 
         If Val(Text8.Text) <> 0 Then
             ' Rows of 1, 2, total or total/2 take the division branch instead. For these,
@@ -425,22 +425,22 @@ Partial Public Class Form1
                 ' 4 columns. Storing the result in an Integer rounds it, so 9 anchors in 3 rows
                 ' gives 3.5, which becomes 4, and the check below rejects it (6 + 8 - 4 = 10, not
                 ' 9).
-                total = Math.Max(2, (Val(Text1.Text) - 2 * Val(Text8.Text) + 4) / 2)
-                If 2 * (Val(Text8.Text)) + 2 * total - 4 <> Val(Text1.Text) Then
-                    x = MsgBox("For total " + Text1.Text + " anchors in a perimeter arrangement, number of rows cannot be  " + Text8.Text)
+                columns = Math.Max(2, (Val(Text1.Text) - 2 * Val(Text8.Text) + 4) / 2)
+                If 2 * (Val(Text8.Text)) + 2 * columns - 4 <> Val(Text1.Text) Then
+                    MsgBox("For total " + Text1.Text + " anchors in a perimeter arrangement, number of rows cannot be  " + Text8.Text)
                     Text8.Text = ""
                 End If
-                If 2 * (Val(Text8.Text)) + 2 * total - 4 = Val(Text1.Text) Then Text9.Text = total
+                If 2 * (Val(Text8.Text)) + 2 * columns - 4 = Val(Text1.Text) Then Text9.Text = columns
             Else
                 ' The quotient is rounded into an Integer, so a row count that does not divide the
                 ' total fails the check below. For example, 6 anchors in 4 rows gives 1.5, which
                 ' becomes 2, and 4*2 = 8 is not 6.
-                total = Val(Text1.Text) / Val(Text8.Text)
-                If Val(Text8.Text) * (total) <> Val(Text1.Text) Then
-                    x = MsgBox("For total " + Text1.Text + " anchors in a grid arrangement, number of rows cannot be  " + Text8.Text)
+                columns = Val(Text1.Text) / Val(Text8.Text)
+                If Val(Text8.Text) * (columns) <> Val(Text1.Text) Then
+                    MsgBox("For total " + Text1.Text + " anchors in a grid arrangement, number of rows cannot be  " + Text8.Text)
                     Text8.Text = ""
                 End If
-                If Val(Text8.Text) * total = Val(Text1.Text) Then Text9.Text = total
+                If Val(Text8.Text) * columns = Val(Text1.Text) Then Text9.Text = columns
             End If
         Else
             Text8.Text = ""

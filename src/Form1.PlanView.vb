@@ -15,7 +15,7 @@ Partial Public Class Form1
         If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("xdg-open", UserManual) Else Process.Start(UserManual)
     End Sub
 
-#Region "INItial image"
+#Region "Initial image"
     ''' <summary>
     ''' Rebuilds the whole plan from the text boxes. A blank box takes a default. The *ch flags
     ''' record which values were typed, and a typed value is labelled with its number while a
@@ -392,7 +392,7 @@ Partial Public Class Form1
 
         ' A single column has zero spacing, so the x spacing dimension is skipped. The same
         ' applies to the y spacing for a single row.
-        If NCOL1 = 1 Then GoTo 100
+        If NCOL1 = 1 Then GoTo RowSpacing
         ARXLOC1 = XLOC + NLTCA
         ARYLOC1 = YLOC + NTPCA / 2
         ARXLOC2 = ARXLOC1 + NSCOL
@@ -407,7 +407,8 @@ Partial Public Class Form1
             g.DrawString(Str(Format(SCOL1, "############0.00")), textfont, Brushes.Blue, TXTXLOC, TXTYLOC)
         End If
 
-100:    If NROW1 = 1 Then GoTo 200
+RowSpacing:
+        If NROW1 = 1 Then GoTo Anchors
         ARXLOC1 = XLOC + NLTCA / 2
         ARYLOC1 = YLOC + NTPCA
         ARXLOC2 = ARXLOC1
@@ -421,7 +422,8 @@ Partial Public Class Form1
         Else
             g.DrawString(Str(Format(SROW1, "############0.00")), textfont, Brushes.Blue, TXTXLOC, TXTYLOC)
         End If
-200:    Dim II As Integer = 1
+Anchors:
+        Dim II As Integer = 1
         ' A1YLOC is moved from the top row, used above for the centroid and dimensions, to the
         ' bottom row. Anchors are placed upward from there, so anchor 1 is bottom-left.
         A1XLOC = XLOC + NLTCA

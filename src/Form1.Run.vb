@@ -39,9 +39,9 @@ Partial Public Class Form1
         Output.simp_outputdisplay(1)
         Output.outputdisplay(1)
 
-        ' From here on, any runtime error jumps to label 30, which closes the wait form and shows
+        ' From here on, any runtime error jumps to InputError, which closes the wait form and shows
         ' "CHECK INPUT!!". Errors in the two display calls above are not trapped.
-        On Error GoTo 30
+        On Error GoTo InputError
 
         'INPUT VALUES HERE 
         arrtype = ComboBox51.Text
@@ -472,8 +472,8 @@ Partial Public Class Form1
             Output.simp_bold("NO APPLIED TENSION. THE FOLLOWING CALCULATIONS ARE SKIPPED:") : Output.simp_NewLine(1)
             Output.simp_bold("1. MASONRY BREAKOUT STRENGTH IN TENSION; ")
             ' And binds tighter than Or, so this reads (MSJC 2005 And ASD) Or Headed Bolt. Pullout
-            ' is listed only for a bent bar under the other cases, which mirrors the branch at
-            ' 454. ShSecNum sets the number of the first shear section.
+            ' is listed only for a bent bar under the other cases, which mirrors the pullout branch
+            ' below. ShSecNum sets the number of the first shear section.
             If code = "MSJC 2005" And Design = "ASD" Or CB = "Headed Bolt" Then
                 Output.simp_bold("AND") : Output.simp_NewLine(1)
                 Output.simp_bold("2. STEEL STRENGTH OF ANCHOR IN TENSION.")
@@ -511,12 +511,12 @@ Partial Public Class Form1
             Call SteelTension()
         End If
 
-20:     If ifshearx = False And ifsheary = False Then
+        If ifshearx = False And ifsheary = False Then
             ' The skipped list is written twice, once to the simplified and once to the detailed
             ' report. Restoring ShSecNum gives both the same numbering.
-            Dim firstShSecNum As Object = ShSecNum
+            Dim firstShSecNum As Integer = ShSecNum
             Output.simp_NewLine(1) : Output.simp_bold("NO APPLIED SHEAR. THE FOLLOWING CALCULATIONS ARE SKIPPED:")
-            ' These conditions must mirror the calls at 500-502 so the section numbers match
+            ' These conditions must mirror the calls below so the section numbers match
             ' whether shear is checked or skipped. Breakout is skipped only for MSJC 2005 ASD,
             ' crushing only for MSJC 2005 Strength, and pryout for MSJC 2005.
             If code = "MSJC 2005" And Design = "Strength" Or code <> "MSJC 2005" Then
@@ -556,12 +556,13 @@ Partial Public Class Form1
             Call SteelShear()
         End If
 
-21:     If iftension = False And ifshearx = False And ifsheary = False Then GoTo 22
+        If iftension = False And ifshearx = False And ifsheary = False Then GoTo ShowOutput
 
         ' The combined strength check runs only when at least one action is applied.
         Call Check_Strength()
 
-22:     If i = 1 Then
+ShowOutput:
+        If i = 1 Then
             WaitForm.Close()
         Else
             ' The output window opens over the main form's top-left corner.
@@ -573,7 +574,8 @@ Partial Public Class Form1
         End If
         Exit Sub
 
-30:     i = 1
+InputError:
+        i = 1
         ' An error can leave a partly written report, which is not shown.
         WaitForm.Close()
         MsgBox("CHECK INPUT!!")

@@ -10,8 +10,8 @@ Partial Public Class Form1
     Private Sub Panel16_Paint(sender As Object, e As PaintEventArgs) Handles Panel16.Paint
         Dim G As Graphics = e.Graphics
 
-        Dim myFont3 As New Font("Microsoft Sans Sarif", 10, FontStyle.Bold)
-        Dim myFontdbelow As New Font("Microsoft Sans Sarif", 8, FontStyle.Bold)
+        Dim myFont3 As New Font("Microsoft Sans Serif", 10, FontStyle.Bold)
+        Dim myFontdbelow As New Font("Microsoft Sans Serif", 8, FontStyle.Bold)
 
         ' Positions are in design pixels scaled by dpiRATIO. For example, 88 at a ratio of 1.5
         ' lands at 132.
@@ -70,9 +70,8 @@ Partial Public Class Form1
     Private Sub Panel3_Paint(sender As Object, e As PaintEventArgs) Handles Panel3.Paint
         Dim G As Graphics = e.Graphics
 
-        Dim myFont3 As New Font("Microsoft Sans Sarif", 10, FontStyle.Bold)
-        Dim myFontdbelow As New Font("Microsoft Sans Sarif", 8, FontStyle.Bold)
-        Dim myFontdbelow2 As New Font("Symbol", 12, FontStyle.Bold)
+        Dim myFont3 As New Font("Microsoft Sans Serif", 10, FontStyle.Bold)
+        Dim myFontdbelow As New Font("Microsoft Sans Serif", 8, FontStyle.Bold)
 
         G.DrawString("f'", myFont3, Brushes.Black, 120 * dpiRATIO, 30 * dpiRATIO)
         G.DrawString("m", myFontdbelow, Brushes.Black, 128 * dpiRATIO, 37 * dpiRATIO)
@@ -85,7 +84,7 @@ Partial Public Class Form1
             value = "u"
         End If
         G.DrawString(value, myFontdbelow, Brushes.Black, 690 * dpiRATIO, 40 * dpiRATIO)
-        myFont3.Dispose() : myFontdbelow.Dispose() : myFontdbelow2.Dispose()
+        myFont3.Dispose() : myFontdbelow.Dispose()
 
     End Sub
 

@@ -3,39 +3,26 @@ Partial Public Class Form1
 
     Private Sub Panel2_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel2.Paint
 
-        Dim g As Graphics
-        g = e.Graphics
+        Dim g As Graphics = e.Graphics
 
-        Dim rectBrush As New Font("Microsoft Sans Sarif", 10, FontStyle.Bold)
-        Dim rectBrush2 As New Font("Microsoft Sans Sarif", 8, FontStyle.Bold)
-        Dim str As String = Nothing
-        str = "N"
+        Dim letterFont As New Font("Microsoft Sans Serif", 10, FontStyle.Bold)
+        Dim subscriptFont As New Font("Microsoft Sans Serif", 8, FontStyle.Bold)
         ' Positions are in design pixels scaled by dpiRATIO, so the labels stay aligned over the
         ' load diagram at any DPI.
-        g.DrawString(str, rectBrush, Brushes.Black, 270 * dpiRATIO, 34 * dpiRATIO)
-        str = "M"
-        g.DrawString(str, rectBrush, Brushes.Black, 653 * dpiRATIO, 61 * dpiRATIO)
-        str = "x"
+        g.DrawString("N", letterFont, Brushes.Black, 270 * dpiRATIO, 34 * dpiRATIO)
+        g.DrawString("M", letterFont, Brushes.Black, 653 * dpiRATIO, 61 * dpiRATIO)
         ' The subscript uses the smaller font and is offset 12 px right and 5 px down from its
         ' letter.
-        g.DrawString(str, rectBrush2, Brushes.Black, 665 * dpiRATIO, 66 * dpiRATIO)
-        str = "M"
-        g.DrawString(str, rectBrush, Brushes.Black, 661 * dpiRATIO, 92 * dpiRATIO)
-        str = "y"
-        g.DrawString(str, rectBrush2, Brushes.Black, 673 * dpiRATIO, 97 * dpiRATIO)
-        str = "V"
-        g.DrawString(str, rectBrush, Brushes.Black, 436 * dpiRATIO, 122 * dpiRATIO)
-        str = "x"
-        g.DrawString(str, rectBrush2, Brushes.Black, 448 * dpiRATIO, 127 * dpiRATIO)
-        str = "V"
-        g.DrawString(str, rectBrush, Brushes.Black, 426 * dpiRATIO, 153 * dpiRATIO)
-        str = "y"
-        g.DrawString(str, rectBrush2, Brushes.Black, 438 * dpiRATIO, 158 * dpiRATIO)
-        str = "M"
-        g.DrawString(str, rectBrush, Brushes.Black, 324 * dpiRATIO, 187 * dpiRATIO)
-        str = "z"
-        g.DrawString(str, rectBrush2, Brushes.Black, 336 * dpiRATIO, 192 * dpiRATIO)
-        rectBrush.Dispose() : rectBrush2.Dispose()
+        g.DrawString("x", subscriptFont, Brushes.Black, 665 * dpiRATIO, 66 * dpiRATIO)
+        g.DrawString("M", letterFont, Brushes.Black, 661 * dpiRATIO, 92 * dpiRATIO)
+        g.DrawString("y", subscriptFont, Brushes.Black, 673 * dpiRATIO, 97 * dpiRATIO)
+        g.DrawString("V", letterFont, Brushes.Black, 436 * dpiRATIO, 122 * dpiRATIO)
+        g.DrawString("x", subscriptFont, Brushes.Black, 448 * dpiRATIO, 127 * dpiRATIO)
+        g.DrawString("V", letterFont, Brushes.Black, 426 * dpiRATIO, 153 * dpiRATIO)
+        g.DrawString("y", subscriptFont, Brushes.Black, 438 * dpiRATIO, 158 * dpiRATIO)
+        g.DrawString("M", letterFont, Brushes.Black, 324 * dpiRATIO, 187 * dpiRATIO)
+        g.DrawString("z", subscriptFont, Brushes.Black, 336 * dpiRATIO, 192 * dpiRATIO)
+        letterFont.Dispose() : subscriptFont.Dispose()
 
     End Sub
 

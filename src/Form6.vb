@@ -13,7 +13,7 @@ Public Class Form6
     ''' Deactivate fires whenever this dialog loses focus, not only on close, so Form1 is re-enabled
     ''' then too.
     ''' </summary>
-    Private Sub Form6_Unload(sender As Object, e As EventArgs) Handles Me.Deactivate
+    Private Sub Form6_Deactivate(sender As Object, e As EventArgs) Handles Me.Deactivate
         Form1.Enabled = True
     End Sub
 
@@ -97,7 +97,7 @@ Public Class Form6
         If nt = 0 Then Exit Sub
         ' indexthread is 1 only right after the user types in Text3; the table lookup is then
         ' skipped so the typed thread count is used.
-        If indexthread = 1 Then GoTo 1
+        If indexthread = 1 Then GoTo AreaFromThreads
         ' The lookup is keyed on Combo1 text, not D, so a typed diameter that is not a listed size
         ' keeps the previous nt.
         If Combo2.Text = "Coarse Thread" Then
@@ -145,7 +145,7 @@ Public Class Form6
         ' When the text changes, this raises Text3_TextChanged, which re-enters Calculate with
         ' indexthread = 1, so that inner pass skips the lookup.
         Text3.Text = nt
-1:
+AreaFromThreads:
         ' Reset so the next diameter or thread-type change takes nt from the table again.
         indexthread = 0
         ' 0.7854 is pi/4. Example: D = 0.25, nt = 20 gives 0.7854 * (0.25 - 0.0487)^2 = 0.032, the
