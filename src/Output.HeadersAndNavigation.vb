@@ -421,7 +421,7 @@ Partial Public Class Output
     ''' <summary>
     ''' Jumps to the last index, disppagenumber - 1.
     ''' </summary>
-    Private Sub LastButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LastIconButton.Click
+    Private Sub LastIconButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LastIconButton.Click
         currentpage = disppagenumber - 1
 
         PictureBox1.Image = pics(currentpage)

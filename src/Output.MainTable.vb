@@ -12,8 +12,8 @@ Partial Class Output
         Dim boxLeft As Single = 475
         Dim boxTop As Single = SharedValues.dispYLOC + 25
         Dim anchorDia As Single = 15
-        Dim plateWidth As Single = CSng(SharedValues.PLX)
-        Dim plateHeight As Single = CSng(SharedValues.PLY)
+        Dim plateWidth As Single = SharedValues.PLX
+        Dim plateHeight As Single = SharedValues.PLY
         ' Fit the plate into the 250 x 250 box keeping its proportions, and centre it along the
         ' axis with room to spare. Example: a 20 x 10 in plate gives scale 12.5, a 250 x 125
         ' drawing and plateTop = boxTop + 62.5.
@@ -34,13 +34,13 @@ Partial Class Output
             plateTop = boxTop
         End If
         Dim drawWidth As Single = plateWidth * scale
-        Dim spacingX As Single = CSng(SharedValues.SX * scale)
-        Dim edgeLeft As Single = CSng(SharedValues.LbeL * scale)
-        Dim plcLeft As Single = CSng(SharedValues.PLCLEFT * scale)
+        Dim spacingX As Single = SharedValues.SX * scale
+        Dim edgeLeft As Single = SharedValues.LbeL * scale
+        Dim plcLeft As Single = SharedValues.PLCLEFT * scale
         Dim drawHeight As Single = plateHeight * scale
-        Dim spacingY As Single = CSng(SharedValues.SY * scale)
-        Dim edgeBottom As Single = CSng(SharedValues.LbeB * scale)
-        Dim plcBottom As Single = CSng(SharedValues.PLCBOTTOM * scale)
+        Dim spacingY As Single = SharedValues.SY * scale
+        Dim edgeBottom As Single = SharedValues.LbeB * scale
+        Dim plcBottom As Single = SharedValues.PLCBOTTOM * scale
         ' Screen Y grows downward, so the first anchor is placed up from the plate's bottom edge
         ' and anchor 1 is the bottom-left one.
         Dim firstAnchorX As Single = plateLeft + (edgeLeft - plcLeft)
@@ -49,14 +49,14 @@ Partial Class Output
         arrowPen.CustomEndCap = arrowcap
         g.DrawRectangle(TablePen2, plateLeft, plateTop, drawWidth, drawHeight)
         Dim poly() As Point
-        Dim bottomLeft As New Point(CInt(plateLeft), CInt(plateTop + drawHeight))
-        Dim bottomRight As New Point(CInt(plateLeft + drawWidth), CInt(plateTop + drawHeight))
-        Dim topRight As New Point(CInt(plateLeft + drawWidth), CInt(plateTop))
-        Dim topLeft As New Point(CInt(plateLeft), CInt(plateTop))
+        Dim bottomLeft As New Point(plateLeft, plateTop + drawHeight)
+        Dim bottomRight As New Point(plateLeft + drawWidth, plateTop + drawHeight)
+        Dim topRight As New Point(plateLeft + drawWidth, plateTop)
+        Dim topLeft As New Point(plateLeft, plateTop)
         ' These coordinates are measured from the plate centre with y up. They map to the screen
         ' by scaling, adding the drawn centre and negating y.
-        Dim naPoint1 As New Point(CInt(PlateCalculations.NA_x1 * scale + plateLeft + drawWidth / 2), CInt(-PlateCalculations.NA_y1 * scale + plateTop + drawHeight / 2))
-        Dim naPoint2 As New Point(CInt(PlateCalculations.NA_x2 * scale + plateLeft + drawWidth / 2), CInt(-PlateCalculations.NA_y2 * scale + plateTop + drawHeight / 2))
+        Dim naPoint1 As New Point(PlateCalculations.NA_x1 * scale + plateLeft + drawWidth / 2, -PlateCalculations.NA_y1 * scale + plateTop + drawHeight / 2)
+        Dim naPoint2 As New Point(PlateCalculations.NA_x2 * scale + plateLeft + drawWidth / 2, -PlateCalculations.NA_y2 * scale + plateTop + drawHeight / 2)
         ' The polygons below treat e_1 to e_4 as the bottom-left, bottom-right, top-right and
         ' top-left corners. They shade the corners whose value is positive, closed off by the line
         ' through the two neutral-axis points. When all four signs match, the whole plate is
@@ -119,32 +119,32 @@ Partial Class Output
         ' Anchors are numbered row by row from the bottom, left to right within a row. The table
         ' rows below use the same numbers.
         If SharedValues.arrtype = "Grid" Then
-            For row As Object = 1 To SharedValues.NROW
-                For col As Object = 1 To SharedValues.NCOL
-                    anchorX = CSng(firstAnchorX + (col - 1) * spacingX - anchorDia / 2)
-                    anchorY = CSng(firstAnchorY - (row - 1) * spacingY - anchorDia / 2)
+            For row As Integer = 1 To SharedValues.NROW
+                For col As Integer = 1 To SharedValues.NCOL
+                    anchorX = firstAnchorX + (col - 1) * spacingX - anchorDia / 2
+                    anchorY = firstAnchorY - (row - 1) * spacingY - anchorDia / 2
                     g.FillEllipse(Brushes.Black, anchorX, anchorY, anchorDia, anchorDia)
-                    g.DrawString(CStr(anchorNum), regTBFont, Brushes.Black, anchorX + 10, anchorY + 10)
+                    g.DrawString(anchorNum, regTBFont, Brushes.Black, anchorX + 10, anchorY + 10)
                     anchorNum += 1
                 Next
             Next
         ElseIf SharedValues.arrtype = "Perimeter" Then
-            For row As Object = 1 To SharedValues.NROW
-                For col As Object = 1 To SharedValues.NCOL
+            For row As Integer = 1 To SharedValues.NROW
+                For col As Integer = 1 To SharedValues.NCOL
                     ' Only the first and last columns and the first and last rows get an anchor.
                     ' Interior positions are skipped without taking a number, so a 3 x 3 perimeter
                     ' gives anchors 1 to 8.
                     If col = 1 Or col = SharedValues.NCOL Then
-                        anchorX = CSng(firstAnchorX + (col - 1) * spacingX - anchorDia / 2)
-                        anchorY = CSng(firstAnchorY - (row - 1) * spacingY - anchorDia / 2)
+                        anchorX = firstAnchorX + (col - 1) * spacingX - anchorDia / 2
+                        anchorY = firstAnchorY - (row - 1) * spacingY - anchorDia / 2
                         g.FillEllipse(Brushes.Black, anchorX, anchorY, anchorDia, anchorDia)
-                        g.DrawString(CStr(anchorNum), regTBFont, Brushes.Black, anchorX + 10, anchorY + 10)
+                        g.DrawString(anchorNum, regTBFont, Brushes.Black, anchorX + 10, anchorY + 10)
                         anchorNum += 1
                     ElseIf row = 1 Or row = SharedValues.NROW Then
-                        anchorX = CSng(firstAnchorX + (col - 1) * spacingX - anchorDia / 2)
-                        anchorY = CSng(firstAnchorY - (row - 1) * spacingY - anchorDia / 2)
+                        anchorX = firstAnchorX + (col - 1) * spacingX - anchorDia / 2
+                        anchorY = firstAnchorY - (row - 1) * spacingY - anchorDia / 2
                         g.FillEllipse(Brushes.Black, anchorX, anchorY, anchorDia, anchorDia)
-                        g.DrawString(CStr(anchorNum), regTBFont, Brushes.Black, anchorX + 10, anchorY + 10)
+                        g.DrawString(anchorNum, regTBFont, Brushes.Black, anchorX + 10, anchorY + 10)
                         anchorNum += 1
                     End If
                 Next
@@ -152,28 +152,28 @@ Partial Class Output
         End If
         ' The x and y axes cross at the anchor group's eccentricity from the plate centre. Each
         ' arm reaches 10% of the drawn plate size to either side.
-        originX = CSng(PlateCalculations.final_anc_ex * scale + plateLeft + drawWidth / 2)
-        originY = CSng(-PlateCalculations.final_anc_ey * scale + plateTop + drawHeight / 2)
-        lineX1 = CSng(originX - 0.1 * drawWidth)
+        originX = PlateCalculations.final_anc_ex * scale + plateLeft + drawWidth / 2
+        originY = -PlateCalculations.final_anc_ey * scale + plateTop + drawHeight / 2
+        lineX1 = originX - 0.1 * drawWidth
         lineY1 = originY
-        lineX2 = CSng(originX + 0.1 * drawWidth)
+        lineX2 = originX + 0.1 * drawWidth
         lineY2 = originY
         labelX = lineX2
         labelY = lineY2
         g.DrawLine(arrowPen, lineX1, lineY1, lineX2, lineY2)
         g.DrawString("x", regTBFont, Brushes.Black, labelX, labelY)
         lineX1 = originX
-        lineY1 = CSng(originY + 0.1 * drawHeight)
+        lineY1 = originY + 0.1 * drawHeight
         lineX2 = originX
-        lineY2 = CSng(originY - 0.1 * drawHeight)
+        lineY2 = originY - 0.1 * drawHeight
         labelX = lineX2 + 5
         labelY = lineY2 - 10
         g.DrawLine(arrowPen, lineX1, lineY1, lineX2, lineY2)
         g.DrawString("y", regTBFont, Brushes.Black, labelX, labelY)
         ' The tension point is offset from the axis origin, not from the plate centre, which
         ' agrees with the "from the centroid of the tension anchors" line in the table.
-        tensionX = CSng(PlateCalculations.final_T_ex * scale + originX)
-        tensionY = CSng(-PlateCalculations.final_T_ey * scale + originY)
+        tensionX = PlateCalculations.final_T_ex * scale + originX
+        tensionY = -PlateCalculations.final_T_ey * scale + originY
         g.FillEllipse(Brushes.DimGray, tensionX - 5, tensionY - 5, 10, 10)
         g.DrawEllipse(grayPen, tensionX - 15, tensionY - 15, 30, 30)
         g.DrawString("ANCHOR FORCES (kips)", regFont_BL, blackBrush, SharedValues.dispLeftMarg, SharedValues.dispYLOC)
@@ -187,7 +187,7 @@ Partial Class Output
         SharedValues.dispYLOC += 5
         ' Rows start at index 1, so element 0 of anchAllAnchors is never listed.
         For anchorIdx As Integer = 1 To PlateCalculations.anchAllAnchors.Count() - 1
-            g.DrawString(CStr(anchorIdx), regTBFont, blackBrush, SharedValues.dispLeftMarg + 30, SharedValues.dispYLOC)
+            g.DrawString(anchorIdx, regTBFont, blackBrush, SharedValues.dispLeftMarg + 30, SharedValues.dispYLOC)
             If PlateCalculations.anchAllAnchors(anchorIdx).intension Then
                 ' T is negated and divided by 1000 for the kips column; for example, T = -2500
                 ' prints 2.50. Anchors not in tension print 0.00.

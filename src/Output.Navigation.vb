@@ -96,7 +96,7 @@ Partial Public Class Output
     ''' <summary>
     ''' Jumps to the last full page. This handler is attached to LastButton.Click.
     ''' </summary>
-    Private Sub LastIconButton_Click(sender As Object, e As EventArgs) Handles LastButton.Click
+    Private Sub LastButton_Click(sender As Object, e As EventArgs) Handles LastButton.Click
         ' With 6 full pages, disppagenumber - 1 is 5, so this shows pics(5) and the first branch
         ' below switches Next and Last off.
         currentpage = (disppagenumber - 1)
@@ -292,7 +292,7 @@ Partial Public Class Output
     ''' <summary>
     ''' Jumps to the last simplified page. This handler is attached to simp_LastIconButton.Click.
     ''' </summary>
-    Private Sub simp_LastButton_Click(sender As Object, e As EventArgs) Handles simp_LastIconButton.Click
+    Private Sub simp_LastIconButton_Click(sender As Object, e As EventArgs) Handles simp_LastIconButton.Click
         currentpage = (simp_disppagenumber - 1)
         PictureBox1.Image = simp_pics(currentpage)
 
@@ -489,7 +489,7 @@ Partial Public Class Output
     ''' <summary>
     ''' Jumps to the last simplified page. This handler is attached to simp_LastButton.Click.
     ''' </summary>
-    Private Sub simp_LastIconButton_Click(sender As Object, e As EventArgs) Handles simp_LastButton.Click
+    Private Sub simp_LastButton_Click(sender As Object, e As EventArgs) Handles simp_LastButton.Click
         ' currentpage is set outright rather than stepped, so this works from any page, including
         ' one carried over from the full set.
         currentpage = (simp_disppagenumber - 1)

@@ -8,16 +8,16 @@ Partial Public Class Output
     ''' </summary>
     Private Sub Output_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
 
-        Dim jij As Integer
-        For jij = 0 To disppagenumber - 1
-            Call HeaderDisplay(g(jij))
-            Call FooterDisplay(g(jij), jij + 1)
+        Dim pageIndex As Integer
+        For pageIndex = 0 To disppagenumber - 1
+            Call HeaderDisplay(g(pageIndex))
+            Call FooterDisplay(g(pageIndex), pageIndex + 1)
         Next
 
-        Dim simp_jij As Integer
-        For simp_jij = 0 To simp_disppagenumber - 1
-            Call simp_HeaderDisplay(simp_g(simp_jij))
-            Call simp_FooterDisplay(simp_g(simp_jij), simp_jij + 1)
+        Dim simp_pageIndex As Integer
+        For simp_pageIndex = 0 To simp_disppagenumber - 1
+            Call simp_HeaderDisplay(simp_g(simp_pageIndex))
+            Call simp_FooterDisplay(simp_g(simp_pageIndex), simp_pageIndex + 1)
         Next
 
         DetailedOutputButton.BackColor = Color.LightGray
@@ -25,7 +25,7 @@ Partial Public Class Output
 
         currentpage = 0
         ' The simplified view opens first, so simp_pics(0) must already exist.
-        PictureBox1.Image = CType(simp_pics(currentpage), System.Drawing.Image)
+        PictureBox1.Image = simp_pics(currentpage)
         simp_PreviousButton.Enabled = False
         simp_FirstButton.Enabled = False
         simp_PreviousIconButton.Enabled = False
@@ -86,7 +86,7 @@ Partial Public Class Output
 
         ' Switching views always returns to the first page, so First and Previous start disabled.
         currentpage = 0
-        PictureBox1.Image = CType(simp_pics(currentpage), System.Drawing.Image)
+        PictureBox1.Image = simp_pics(currentpage)
         simp_PreviousButton.Enabled = False
         simp_FirstButton.Enabled = False
         simp_PreviousIconButton.Enabled = False
@@ -147,7 +147,7 @@ Partial Public Class Output
 
         ' The detailed view also restarts at page 0 and needs pics(0) to exist.
         currentpage = 0
-        PictureBox1.Image = CType(pics(currentpage), System.Drawing.Image)
+        PictureBox1.Image = pics(currentpage)
         PreviousButton.Enabled = False
         FirstButton.Enabled = False
         PreviousIconButton.Enabled = False

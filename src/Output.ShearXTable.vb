@@ -48,15 +48,15 @@ Partial Public Class Output
         Dim model_left_from_ccf As Single = PLCLEFT * scale
         ' This is the scaled plate height. It is used both as the rectangle height and to find the
         ' plate's bottom edge.
-        Dim model_bottom_from_ccf As Single = hgt * scale
+        Dim height_model As Single = hgt * scale
         Dim shear_y_scaled As Single = SY * scale
         Dim bottom_edge_to_first_anchor_y As Single = LbeB * scale
-        Dim model_bottom_from_cff As Single = PLCBOTTOM * scale
+        Dim model_bottom_from_ccf As Single = PLCBOTTOM * scale
 
-        Dim left_edge_of_model As Single = image_model_left + (left_edge_to_first_anchor_x - model_left_from_ccf)
+        Dim first_anchor_x As Single = image_model_left + (left_edge_to_first_anchor_x - model_left_from_ccf)
         ' Screen Y grows downward, so this is the Y of the bottom anchor row. Each later row is
         ' placed higher by subtracting from it.
-        Dim top_edge_of_model As Single = image_model_top + model_bottom_from_ccf - (bottom_edge_to_first_anchor_y - model_bottom_from_cff)
+        Dim first_anchor_y As Single = image_model_top + height_model - (bottom_edge_to_first_anchor_y - model_bottom_from_ccf)
 
         ' Set the line cap style.
         arrowPen.EndCap = Drawing2D.LineCap.ArrowAnchor
@@ -64,7 +64,7 @@ Partial Public Class Output
         arrowPen.CustomEndCap = arrowcap
 
 
-        g.DrawRectangle(TablePen2, image_model_left, image_model_top, width_model, model_bottom_from_ccf)
+        g.DrawRectangle(TablePen2, image_model_left, image_model_top, width_model, height_model)
 
         ' Anchors are numbered in drawing order: bottom row first, left to right. The number also
         ' indexes anchAllAnchors, so that list must be in the same order for labels and highlights
@@ -74,10 +74,10 @@ Partial Public Class Output
         Dim mainyloc As Single
 
         If arrtype = "Grid" Then
-            For row As Object = 1 To NROW
-                For line As Object = 1 To NCOL
-                    mainxloc = left_edge_of_model + ((line - 1) * shear_x_scaled) - (anchor_dia / 2)
-                    mainyloc = top_edge_of_model - ((row - 1) * shear_y_scaled) - (anchor_dia / 2)
+            For row As Integer = 1 To NROW
+                For col As Integer = 1 To NCOL
+                    mainxloc = first_anchor_x + ((col - 1) * shear_x_scaled) - (anchor_dia / 2)
+                    mainyloc = first_anchor_y - ((row - 1) * shear_y_scaled) - (anchor_dia / 2)
                     g.FillEllipse(Brushes.LightGray, mainxloc, mainyloc, anchor_dia, anchor_dia)
                     g.DrawString(anchornumber, regTBFont, Brushes.Gray, mainxloc + 10, mainyloc + 10)
 
@@ -108,18 +108,18 @@ Partial Public Class Output
                         End If
                     Next m
                     anchornumber += 1
-                Next line
+                Next col
             Next row
         ElseIf arrtype = "Perimeter" Then
-            For row As Object = 1 To NROW
-                For line As Object = 1 To NCOL
+            For row As Integer = 1 To NROW
+                For col As Integer = 1 To NCOL
                     ' Perimeter layout: the first and last columns are drawn on every row.
                     ' Interior columns are drawn only on the first and last rows. Numbering counts
                     ' only drawn anchors, so anchAllAnchors must list just these anchors, in this
                     ' order.
-                    If line = 1 Or line = NCOL Then
-                        mainxloc = left_edge_of_model + ((line - 1) * shear_x_scaled) - (anchor_dia / 2)
-                        mainyloc = top_edge_of_model - ((row - 1) * shear_y_scaled) - (anchor_dia / 2)
+                    If col = 1 Or col = NCOL Then
+                        mainxloc = first_anchor_x + ((col - 1) * shear_x_scaled) - (anchor_dia / 2)
+                        mainyloc = first_anchor_y - ((row - 1) * shear_y_scaled) - (anchor_dia / 2)
                         g.FillEllipse(Brushes.LightGray, mainxloc, mainyloc, anchor_dia, anchor_dia)
                         g.DrawString(anchornumber, regTBFont, Brushes.Gray, mainxloc + 10, mainyloc + 10)
                         For m = 1 To prntshearBO_x.Count - 1
@@ -142,8 +142,8 @@ Partial Public Class Output
                         Next m
                         anchornumber += 1
                     ElseIf row = 1 Or row = NROW Then
-                        mainxloc = left_edge_of_model + ((line - 1) * shear_x_scaled) - (anchor_dia / 2)
-                        mainyloc = top_edge_of_model - ((row - 1) * shear_y_scaled) - (anchor_dia / 2)
+                        mainxloc = first_anchor_x + ((col - 1) * shear_x_scaled) - (anchor_dia / 2)
+                        mainyloc = first_anchor_y - ((row - 1) * shear_y_scaled) - (anchor_dia / 2)
                         g.FillEllipse(Brushes.LightGray, mainxloc, mainyloc, anchor_dia, anchor_dia)
                         g.DrawString(anchornumber, regTBFont, Brushes.Gray, mainxloc + 10, mainyloc + 10)
                         For m = 1 To prntshearBO_x.Count - 1
@@ -166,7 +166,7 @@ Partial Public Class Output
                         Next m
                         anchornumber += 1
                     End If
-                Next line
+                Next col
             Next row
 
 
@@ -203,8 +203,8 @@ Partial Public Class Output
 
         ' If the table is shorter than the plan, this moves later output below the plan's bottom
         ' edge.
-        If dispYLOC < image_model_top + model_bottom_from_ccf Then
-            dispYLOC = image_model_top + model_bottom_from_ccf
+        If dispYLOC < image_model_top + height_model Then
+            dispYLOC = image_model_top + height_model
         End If
     End Sub
 

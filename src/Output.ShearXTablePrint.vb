@@ -45,12 +45,12 @@ Partial Public Class Output
         End If
 
         Dim NewWidth As Single = plOrgWidth * Ratio
-        Dim SX As Single = CSng(SharedValues.SX * Ratio)
-        Dim LbeL As Single = CSng(SharedValues.LbeL * Ratio)
+        Dim SX As Single = SharedValues.SX * Ratio
+        Dim LbeL As Single = SharedValues.LbeL * Ratio
         Dim PLCLEFT As Single = SharedValues.PLCLEFT * Ratio
         Dim NewHeight As Single = plOrgHeight * Ratio
-        Dim SY As Single = CSng(SharedValues.SY * Ratio)
-        Dim LbeB As Single = CSng(SharedValues.LbeB * Ratio)
+        Dim SY As Single = SharedValues.SY * Ratio
+        Dim LbeB As Single = SharedValues.LbeB * Ratio
         Dim PLCBOTTOM As Single = SharedValues.PLCBOTTOM * Ratio
         Dim locx As Single = NewX + (LbeL - PLCLEFT)
         ' Screen y grows downward, so the first anchor row is placed up from the plate's bottom

@@ -11,8 +11,8 @@ Partial Public Class Output
         Dim shN2lx As Single = 275, shG2Y As Single = dispYLOC + 25
         Dim dia2 As Single = 15
         Dim scalar_x2 As Single, scalar_y2 As Single
-        Dim PLX As Single = CSng(SharedValues.PLX)
-        Dim PLY As Single = CSng(SharedValues.PLY)
+        Dim PLX As Single = SharedValues.PLX
+        Dim PLY As Single = SharedValues.PLY
         Dim fltOXrng As Single, fltOYrng As Single
         Dim ix As Single, iy As Single, r2y As Single
         Dim sx2y As Single, lbel2 As Single, pxmin As Single
@@ -66,8 +66,8 @@ Partial Public Class Output
         Dim anch_no As Integer = 1
 
         If arrtype = "Grid" Then
-            For rowNo As Object = 1 To NROW Step 1
-                For colNo As Object = 1 To NCOL Step 1
+            For rowNo As Integer = 1 To NROW Step 1
+                For colNo As Integer = 1 To NCOL Step 1
                     Dim tlx2 As Single = llx2y + (colNo - 1) * sx2y - dia2 / 2
                     Dim tly2 As Single = lly2y - (rowNo - 1) * sy2y - (dia2 / 2)
 
@@ -118,8 +118,8 @@ Partial Public Class Output
             '                         **'ROW 5  '        sy2y    **'trow
             '                              sx2y           
 
-            For rowNo As Object = 1 To NROW Step 1
-                For colNo As Object = 1 To NCOL Step 1
+            For rowNo As Integer = 1 To NROW Step 1
+                For colNo As Integer = 1 To NCOL Step 1
                     ' The side columns take every row. The top and bottom rows take only the inner
                     ' columns, so corners are drawn and numbered once.
                     If colNo = 1 Or colNo = NCOL Then

@@ -10,17 +10,17 @@ Module PublicFunctions
         ' read.
         OTHER_Fy = 0
         Dim line As String
-        Dim ab As String
+        Dim tag As String
         Dim mach_text As String
         Dim nr As Integer
         Do Until EOF(3)
             line = LineInput(3)
-            ab = Mid(line, 1, 4)
-            If ab = "PREP" Then prep9 = Mid(line, 40, 75)
-            If ab = "PHNE" Then phn9 = Mid(line, 40, 65)
-            If ab = "MAIL" Then email9 = Mid(line, 40, 75)
-            If ab = "PROJ" Then pro9 = Mid(line, 40, 75)
-            If ab = "COMP" Then comp9 = Mid(line, 40, 75)
+            tag = Mid(line, 1, 4)
+            If tag = "PREP" Then prep9 = Mid(line, 40, 75)
+            If tag = "PHNE" Then phn9 = Mid(line, 40, 65)
+            If tag = "MAIL" Then email9 = Mid(line, 40, 75)
+            If tag = "PROJ" Then pro9 = Mid(line, 40, 75)
+            If tag = "COMP" Then comp9 = Mid(line, 40, 75)
             ' These boxes are refreshed on every line, so they show the header values read so far.
             With Form1
                 .tb91.Text = prep9
@@ -29,10 +29,10 @@ Module PublicFunctions
                 .tb95.Text = pro9
                 .tb96.Text = comp9
             End With
-            If ab = "ARTY" Then
+            If tag = "ARTY" Then
                 Form1.ComboBox51.Text = Mid(line, 40, 60)
             End If
-            If ab = "NACH" Then
+            If tag = "NACH" Then
                 ' A zero or non-numeric value leaves the box as it was. The same guard applies to
                 ' every Val(...) <> 0 check below.
                 If Val(Mid(line, 40, 60)) <> 0 Then
@@ -52,7 +52,7 @@ Module PublicFunctions
                     End If
                 End If
             End If
-            If ab = "NROW" Then
+            If tag = "NROW" Then
                 ' nr comes from an earlier NACH line. If NACH comes later in the file, nr is still
                 ' 0 here.
                 If Val(Mid(line, 40, 60)) <> 0 Then
@@ -64,7 +64,7 @@ Module PublicFunctions
                     End If
                 End If
             End If
-            If ab = "NCOL" Then
+            If tag = "NCOL" Then
                 If Val(Mid(line, 40, 60)) <> 0 Then
                     If Title <> "AnchorPro v2 Free Edition" Then Form1.Text9.Text = Val(Mid(line, 40, 60))
                     If Title = "AnchorPro v2 Free Edition" Then
@@ -74,59 +74,59 @@ Module PublicFunctions
                     End If
                 End If
             End If
-            If ab = "SCOL" Then
+            If tag = "SCOL" Then
                 If Val(Mid(line, 40, 60)) <> 0 Then Form1.Text10.Text = Val(Mid(line, 40, 60))
             End If
-            If ab = "SROW" Then
+            If tag = "SROW" Then
                 If Val(Mid(line, 40, 60)) <> 0 Then Form1.Text11.Text = Val(Mid(line, 40, 60))
             End If
-            If ab = "RTCA" Then
+            If tag = "RTCA" Then
                 If Val(Mid(line, 40, 60)) <> 0 Then Form1.Text13.Text = Val(Mid(line, 40, 60))
             End If
-            If ab = "LTCA" Then
+            If tag = "LTCA" Then
                 If Val(Mid(line, 40, 60)) <> 0 Then Form1.Text12.Text = Val(Mid(line, 40, 60))
             End If
-            If ab = "TPCA" Then
+            If tag = "TPCA" Then
                 If Val(Mid(line, 40, 60)) <> 0 Then Form1.Text14.Text = Val(Mid(line, 40, 60))
             End If
-            If ab = "BMCA" Then
+            If tag = "BMCA" Then
                 If Val(Mid(line, 40, 60)) <> 0 Then Form1.Text15.Text = Val(Mid(line, 40, 60))
             End If
             ' ifplate is kept after this line, and the PL tags below are read only after IFPL has
             ' set it to "YES". IFPL must therefore come before PLLX..PLCB, as filesave writes it.
-            If ab = "IFPL" Then
+            If tag = "IFPL" Then
                 ifplate = Mid(line, 40, 60)
             End If
             If ifplate = "YES" Then
                 Form1.CheckBox151.Checked = True
-                If ab = "PLLX" Then
+                If tag = "PLLX" Then
                     If Val(Mid(line, 40, 60)) <> 0 Then Form1.TextBox151.Text = Val(Mid(line, 40, 60))
                 End If
-                If ab = "PLLY" Then
+                If tag = "PLLY" Then
                     If Val(Mid(line, 40, 60)) <> 0 Then Form1.TextBox152.Text = Val(Mid(line, 40, 60))
                 End If
-                If ab = "PLCL" Then
+                If tag = "PLCL" Then
                     If Val(Mid(line, 40, 60)) <> 0 Then Form1.TextBox153.Text = Val(Mid(line, 40, 60))
                 End If
-                If ab = "PLCR" Then
+                If tag = "PLCR" Then
                     If Val(Mid(line, 40, 60)) <> 0 Then Form1.TextBox154.Text = Val(Mid(line, 40, 60))
                 End If
-                If ab = "PLCT" Then
+                If tag = "PLCT" Then
                     If Val(Mid(line, 40, 60)) <> 0 Then Form1.TextBox155.Text = Val(Mid(line, 40, 60))
                 End If
-                If ab = "PLCB" Then
+                If tag = "PLCB" Then
                     If Val(Mid(line, 40, 60)) <> 0 Then Form1.TextBox156.Text = Val(Mid(line, 40, 60))
                 End If
             Else
                 Form1.CheckBox151.Checked = False
             End If
-            If ab = "PREX" Then
+            If tag = "PREX" Then
                 If Val(Mid(line, 40, 60)) <> 0 Then Form1.TextBox161.Text = Val(Mid(line, 40, 60))
             End If
-            If ab = "PREY" Then
+            If tag = "PREY" Then
                 If Val(Mid(line, 40, 60)) <> 0 Then Form1.TextBox162.Text = Val(Mid(line, 40, 60))
             End If
-            If ab = "TACH" Then
+            If tag = "TACH" Then
                 Form1.Combo1.Text = Mid(line, 40, 60)
             End If
             ' This test runs on every line, not only on TACH, so any value equal to "Headed Bar"
@@ -134,7 +134,7 @@ Module PublicFunctions
             If Mid(line, 40, 60) = "Headed Bar" Then
                 Form1.Combo1.Text = "Headed Bolt"
             End If
-            If ab = "MACH" Then
+            If tag = "MACH" Then
                 ST = Mid(line, 40, 60)
                 ' Materials in this list are replaced with ASTM A 307 Grade A before they reach
                 ' the combo box.
@@ -147,11 +147,11 @@ Module PublicFunctions
             End If
             ' Both tags are accepted. The value is read only when the MACH line came earlier and
             ' set ST to "OTHER".
-            If (ab = "FYTA" Or ab = "FSTR") And ST = "OTHER" Then
+            If (tag = "FYTA" Or tag = "FSTR") And ST = "OTHER" Then
                 Form1.Text17.Text = Val(Mid(line, 40, 60))
                 OTHER_Fy = Form1.Text17.Text
             End If
-            If ab = "DACH" Then
+            If tag = "DACH" Then
                 If Val(Mid(line, 40, 60)) <> 0 Then Form1.Text2.Text = Val(Mid(line, 40, 60))
                 ' Free edition: diameters above 0.5 are capped at 0.5. Loading continues.
                 If Title = "AnchorPro v2 Free Edition" And Val(Mid(line, 40, 60)) > 0.5 Then
@@ -159,19 +159,19 @@ Module PublicFunctions
                     MsgBox("Maximum diameter of anchors allowed in this free version is 0.5 inch")
                 End If
             End If
-            If ab = "ANAB" Then
+            If tag = "ANAB" Then
                 If Val(Mid(line, 40, 60)) <> 0 Then Form1.Text3.Text = Val(Mid(line, 40, 60))
             End If
-            If ab = "MSTM" Then
+            If tag = "MSTM" Then
                 If Val(Mid(line, 40, 60)) <> 0 Then Form1.Text16.Text = Val(Mid(line, 40, 60))
             End If
-            If ab = "ANLB" Then
+            If tag = "ANLB" Then
                 If Val(Mid(line, 40, 60)) <> 0 Then Form1.Text4.Text = Val(Mid(line, 40, 60))
             End If
-            If ab = "ANEB" Then
+            If tag = "ANEB" Then
                 If Val(Mid(line, 40, 60)) <> 0 Then Form1.Text5.Text = Val(Mid(line, 40, 60))
             End If
-            If ab = "MSFM" Then
+            If tag = "MSFM" Then
                 ' In the free edition the file value is never loaded. Text6 keeps its current
                 ' value, and any value other than 1500 only shows a message.
                 If Title <> "AnchorPro v2 Free Edition" Then Form1.Text6.Text = Val(Mid(line, 40, 60))
@@ -181,34 +181,34 @@ Module PublicFunctions
                     End If
                 End If
             End If
-            If ab = "CODE" Then
+            If tag = "CODE" Then
                 code = Mid(line, 40, 60)
             End If
-            If ab = "DSGN" Then
+            If tag = "DSGN" Then
                 Design = Mid(line, 40, 60)
             End If
             ' Written on every line, so the combo boxes end with the last CODE and DSGN values in
             ' the file.
             Form1.Combo91.Text = Design
             Form1.Combo92.Text = code
-            If ab = "NUTL" Then
+            If tag = "NUTL" Then
                 ' The load values have no zero guard, so a zero in the file replaces the current
                 ' entry.
                 Form1.TextBox1013.Text = Val(Mid(line, 40, 60))
             End If
-            If ab = "MXTL" Then
+            If tag = "MXTL" Then
                 Form1.TextBox1015.Text = Val(Mid(line, 40, 60))
             End If
-            If ab = "MYTL" Then
+            If tag = "MYTL" Then
                 Form1.TextBox1017.Text = Val(Mid(line, 40, 60))
             End If
-            If ab = "VXTL" Then
+            If tag = "VXTL" Then
                 Form1.TextBox1022.Text = Val(Mid(line, 40, 60))
             End If
-            If ab = "VYTL" Then
+            If tag = "VYTL" Then
                 Form1.TextBox1024.Text = Val(Mid(line, 40, 60))
             End If
-            If ab = "MZTL" Then
+            If tag = "MZTL" Then
                 Form1.TextBox1026.Text = Val(Mid(line, 40, 60))
             End If
         Loop
