@@ -43,13 +43,13 @@ Partial Public Class Output
 
         ' Set variables to scaled sizes.
         Dim width_model As Single = wid * scale
-        Dim shear_x_scaled As Single = SX * scale
+        Dim spacing_x_scaled As Single = SX * scale
         Dim left_edge_to_first_anchor_x As Single = LbeL * scale
         Dim model_left_from_ccf As Single = PLCLEFT * scale
         ' This is the scaled plate height. It is used both as the rectangle height and to find the
         ' plate's bottom edge.
         Dim height_model As Single = hgt * scale
-        Dim shear_y_scaled As Single = SY * scale
+        Dim spacing_y_scaled As Single = SY * scale
         Dim bottom_edge_to_first_anchor_y As Single = LbeB * scale
         Dim model_bottom_from_ccf As Single = PLCBOTTOM * scale
 
@@ -76,8 +76,8 @@ Partial Public Class Output
         If arrtype = "Grid" Then
             For row As Integer = 1 To NROW
                 For col As Integer = 1 To NCOL
-                    mainxloc = first_anchor_x + ((col - 1) * shear_x_scaled) - (anchor_dia / 2)
-                    mainyloc = first_anchor_y - ((row - 1) * shear_y_scaled) - (anchor_dia / 2)
+                    mainxloc = first_anchor_x + ((col - 1) * spacing_x_scaled) - (anchor_dia / 2)
+                    mainyloc = first_anchor_y - ((row - 1) * spacing_y_scaled) - (anchor_dia / 2)
                     g.FillEllipse(Brushes.LightGray, mainxloc, mainyloc, anchor_dia, anchor_dia)
                     g.DrawString(anchornumber, regTBFont, Brushes.Gray, mainxloc + 10, mainyloc + 10)
 
@@ -118,8 +118,8 @@ Partial Public Class Output
                     ' only drawn anchors, so anchAllAnchors must list just these anchors, in this
                     ' order.
                     If col = 1 Or col = NCOL Then
-                        mainxloc = first_anchor_x + ((col - 1) * shear_x_scaled) - (anchor_dia / 2)
-                        mainyloc = first_anchor_y - ((row - 1) * shear_y_scaled) - (anchor_dia / 2)
+                        mainxloc = first_anchor_x + ((col - 1) * spacing_x_scaled) - (anchor_dia / 2)
+                        mainyloc = first_anchor_y - ((row - 1) * spacing_y_scaled) - (anchor_dia / 2)
                         g.FillEllipse(Brushes.LightGray, mainxloc, mainyloc, anchor_dia, anchor_dia)
                         g.DrawString(anchornumber, regTBFont, Brushes.Gray, mainxloc + 10, mainyloc + 10)
                         For m = 1 To prntshearBO_x.Count - 1
@@ -142,8 +142,8 @@ Partial Public Class Output
                         Next m
                         anchornumber += 1
                     ElseIf row = 1 Or row = NROW Then
-                        mainxloc = first_anchor_x + ((col - 1) * shear_x_scaled) - (anchor_dia / 2)
-                        mainyloc = first_anchor_y - ((row - 1) * shear_y_scaled) - (anchor_dia / 2)
+                        mainxloc = first_anchor_x + ((col - 1) * spacing_x_scaled) - (anchor_dia / 2)
+                        mainyloc = first_anchor_y - ((row - 1) * spacing_y_scaled) - (anchor_dia / 2)
                         g.FillEllipse(Brushes.LightGray, mainxloc, mainyloc, anchor_dia, anchor_dia)
                         g.DrawString(anchornumber, regTBFont, Brushes.Gray, mainxloc + 10, mainyloc + 10)
                         For m = 1 To prntshearBO_x.Count - 1

@@ -7,58 +7,58 @@ Partial Public Class Output
     Inherits System.Windows.Forms.Form
 
     Public Sub shear_y_table(ByRef g As Graphics)
-        Dim owrng As Single = 200, ohrng As Single = 200
-        Dim shN2lx As Single = 275, shG2Y As Single = dispYLOC + 25
-        Dim dia2 As Single = 15
-        Dim scalar_x2 As Single, scalar_y2 As Single
+        Dim image_model_width As Single = 200, image_model_height As Single = 200
+        Dim image_model_left As Single = 275, image_model_top As Single = dispYLOC + 25
+        Dim anchor_dia As Single = 15
+        Dim plate_left As Single, scale As Single
         Dim PLX As Single = SharedValues.PLX
         Dim PLY As Single = SharedValues.PLY
-        Dim fltOXrng As Single, fltOYrng As Single
-        Dim ix As Single, iy As Single, r2y As Single
-        Dim sx2y As Single, lbel2 As Single, pxmin As Single
-        Dim sy2y As Single, lbeb2 As Single, pymin As Single
-        Dim llx2y As Single, lly2y As Single
+        Dim scaleX As Single, scaleY As Single
+        Dim width_model As Single, height_model As Single, plate_top As Single
+        Dim spacing_x_scaled As Single, edge_left_scaled As Single, plate_edge_left_scaled As Single
+        Dim spacing_y_scaled As Single, edge_bottom_scaled As Single, plate_edge_bottom_scaled As Single
+        Dim first_anchor_x As Single, first_anchor_y As Single
         ' Fit the plate into a 200 by 200 box while keeping its aspect ratio. The smaller of the
         ' two ratios becomes the single scale for both axes.
-        fltOXrng = (owrng / PLX)
-        fltOYrng = (ohrng / PLY)
+        scaleX = (image_model_width / PLX)
+        scaleY = (image_model_height / PLY)
 
-        If fltOXrng < fltOYrng Then
-            scalar_y2 = fltOXrng
-            scalar_x2 = shN2lx
+        If scaleX < scaleY Then
+            scale = scaleX
+            plate_left = image_model_left
             ' The width fills the box, so the plate is centred vertically. For example, PLX = 20
-            ' and PLY = 10 give a scale of 10, a 200 by 100 plate, and r2y = shG2Y + 50.
-            r2y = shG2Y + (ohrng - (scalar_y2 * PLY)) / 2
-        ElseIf fltOXrng > fltOYrng Then
-            scalar_y2 = fltOYrng
+            ' and PLY = 10 give a scale of 10, a 200 by 100 plate, and plate_top = image_model_top + 50.
+            plate_top = image_model_top + (image_model_height - (scale * PLY)) / 2
+        ElseIf scaleX > scaleY Then
+            scale = scaleY
             ' The height fills the box, so the plate is centred horizontally instead.
-            scalar_x2 = shN2lx + (owrng - (scalar_y2 * PLX)) / 2
-            r2y = shG2Y
+            plate_left = image_model_left + (image_model_width - (scale * PLX)) / 2
+            plate_top = image_model_top
         Else
-            scalar_y2 = fltOXrng
-            scalar_x2 = shN2lx
-            r2y = shG2Y
+            scale = scaleX
+            plate_left = image_model_left
+            plate_top = image_model_top
         End If
 
         ' Every plate dimension and spacing uses the same scale, so the drawing does not distort.
-        ix = PLX * scalar_y2
-        sx2y = SX * scalar_y2
-        lbel2 = LbeL * scalar_y2
-        pxmin = PLCLEFT * scalar_y2
-        iy = PLY * scalar_y2
-        sy2y = SY * scalar_y2
-        lbeb2 = LbeB * scalar_y2
-        pymin = PLCBOTTOM * scalar_y2
+        width_model = PLX * scale
+        spacing_x_scaled = SX * scale
+        edge_left_scaled = LbeL * scale
+        plate_edge_left_scaled = PLCLEFT * scale
+        height_model = PLY * scale
+        spacing_y_scaled = SY * scale
+        edge_bottom_scaled = LbeB * scale
+        plate_edge_bottom_scaled = PLCBOTTOM * scale
 
         ' This is the screen position of anchor 1. Y is measured up from the plate's bottom edge
-        ' (r2y + iy) because screen Y grows downward, so later rows are drawn above it.
-        llx2y = scalar_x2 + (lbel2 - pxmin)
-        lly2y = r2y + iy - (lbeb2 - pymin)
+        ' (plate_top + height_model) because screen Y grows downward, so later rows are drawn above it.
+        first_anchor_x = plate_left + (edge_left_scaled - plate_edge_left_scaled)
+        first_anchor_y = plate_top + height_model - (edge_bottom_scaled - plate_edge_bottom_scaled)
 
         arrowPen.EndCap = LineCap.ArrowAnchor
         arrowPen.CustomEndCap = arrowcap
 
-        g.DrawRectangle(TablePen2, scalar_x2, r2y, ix, iy)
+        g.DrawRectangle(TablePen2, plate_left, plate_top, width_model, height_model)
 
         Dim ii As Integer, jj As Integer
         ' anch_no indexes anchAllAnchors. The order in which anchors are drawn here must match the
@@ -68,13 +68,13 @@ Partial Public Class Output
         If arrtype = "Grid" Then
             For rowNo As Integer = 1 To NROW Step 1
                 For colNo As Integer = 1 To NCOL Step 1
-                    Dim tlx2 As Single = llx2y + (colNo - 1) * sx2y - dia2 / 2
-                    Dim tly2 As Single = lly2y - (rowNo - 1) * sy2y - (dia2 / 2)
+                    Dim anchor_x As Single = first_anchor_x + (colNo - 1) * spacing_x_scaled - anchor_dia / 2
+                    Dim anchor_y As Single = first_anchor_y - (rowNo - 1) * spacing_y_scaled - (anchor_dia / 2)
 
                     ' Every anchor is drawn in gray first. Anchors that carry shear are drawn over
                     ' in black below.
-                    g.FillEllipse(Brushes.LightGray, tlx2, tly2, dia2, dia2)
-                    g.DrawString(anch_no, regTBFont, Brushes.Gray, tlx2 + 10, tly2 + 10)
+                    g.FillEllipse(Brushes.LightGray, anchor_x, anchor_y, anchor_dia, anchor_dia)
+                    g.DrawString(anch_no, regTBFont, Brushes.Gray, anchor_x + 10, anchor_y + 10)
 
                     ' Index 0 is skipped in both lists. An anchor is matched to a shear entry only
                     ' by exact equality of x and y.
@@ -89,21 +89,17 @@ Partial Public Class Output
                                     If (y_sh_dir = "positive" And prntshearBO_y(ii).V_y > 0) Or
                                (y_sh_dir = "negative" And prntshearBO_y(ii).V_y < 0) Then
 
-                                        g.FillEllipse(Brushes.Black, tlx2, tly2, dia2, dia2)
-                                        g.DrawString(anch_no, regTBFont, Brushes.Black, tlx2 + 10, tly2 + 10)
+                                        g.FillEllipse(Brushes.Black, anchor_x, anchor_y, anchor_dia, anchor_dia)
+                                        g.DrawString(anch_no, regTBFont, Brushes.Black, anchor_x + 10, anchor_y + 10)
                                         ' For positive shear, the arrow points up from the top of
                                         ' the circle. For negative shear, it points down from
                                         ' below the circle.
-                                        If y_sh_dir = "positive" Then g.DrawLine(arrowPen, tlx2 + 7, tly2, tlx2 + 7, tly2 - 10)
-                                        If y_sh_dir = "negative" Then g.DrawLine(arrowPen, tlx2 + 7, tly2 + 15, tlx2 + 7, tly2 + 25)
+                                        If y_sh_dir = "positive" Then g.DrawLine(arrowPen, anchor_x + 7, anchor_y, anchor_x + 7, anchor_y - 10)
+                                        If y_sh_dir = "negative" Then g.DrawLine(arrowPen, anchor_x + 7, anchor_y + 15, anchor_x + 7, anchor_y + 25)
 
-                                    Else
                                     End If
-                                Else
                                 End If
-                            Else
                             End If
-                        Else
                         End If
 
                     Next ii
@@ -111,22 +107,16 @@ Partial Public Class Output
                 Next colNo
             Next rowNo
         ElseIf arrtype = "Perimeter" Then
-            '                         **'ROW 1               '   **'trow
-            '                         **'ROW 2           sy2y    **'trow
-            'scalar_x2--llx2y--/\^/\   **'ROW 3           sy2y    **'trow
-            'scalar_r2--lly2y----------**'ROW 4  '        sy2y    **'trow
-            '                         **'ROW 5  '        sy2y    **'trow
-            '                              sx2y           
 
             For rowNo As Integer = 1 To NROW Step 1
                 For colNo As Integer = 1 To NCOL Step 1
                     ' The side columns take every row. The top and bottom rows take only the inner
                     ' columns, so corners are drawn and numbered once.
                     If colNo = 1 Or colNo = NCOL Then
-                        Dim tlx2 As Single = llx2y + (colNo - 1) * sx2y - dia2 / 2
-                        Dim tly2 As Single = lly2y - (rowNo - 1) * sy2y - (dia2 / 2)
-                        g.FillEllipse(Brushes.LightGray, tlx2, tly2, dia2, dia2)
-                        g.DrawString(anch_no, regTBFont, Brushes.Gray, tlx2 + 10, tly2 + 10)
+                        Dim anchor_x As Single = first_anchor_x + (colNo - 1) * spacing_x_scaled - anchor_dia / 2
+                        Dim anchor_y As Single = first_anchor_y - (rowNo - 1) * spacing_y_scaled - (anchor_dia / 2)
+                        g.FillEllipse(Brushes.LightGray, anchor_x, anchor_y, anchor_dia, anchor_dia)
+                        g.DrawString(anch_no, regTBFont, Brushes.Gray, anchor_x + 10, anchor_y + 10)
 
                         For jj = 1 To prntshearBO_y.Count - 1
                             If anchAllAnchors(anch_no).x = prntshearBO_y(jj).x Then
@@ -136,29 +126,25 @@ Partial Public Class Output
 
                                         If (y_sh_dir = "positive" And prntshearBO_y(jj).V_y > 0) Or
                                (y_sh_dir = "negative" And prntshearBO_y(jj).V_y < 0) Then
-                                            g.FillEllipse(Brushes.Black, tlx2, tly2, dia2, dia2)
-                                            g.DrawString(anch_no, regTBFont, Brushes.Black, tlx2 + 10, tly2 + 10)
-                                            If y_sh_dir = "positive" Then g.DrawLine(arrowPen, tlx2 + 7, tly2, tlx2 + 7, tly2 - 10)
-                                            If y_sh_dir = "negative" Then g.DrawLine(arrowPen, tlx2 + 7, tly2 + 15, tlx2 + 7, tly2 + 25)
+                                            g.FillEllipse(Brushes.Black, anchor_x, anchor_y, anchor_dia, anchor_dia)
+                                            g.DrawString(anch_no, regTBFont, Brushes.Black, anchor_x + 10, anchor_y + 10)
+                                            If y_sh_dir = "positive" Then g.DrawLine(arrowPen, anchor_x + 7, anchor_y, anchor_x + 7, anchor_y - 10)
+                                            If y_sh_dir = "negative" Then g.DrawLine(arrowPen, anchor_x + 7, anchor_y + 15, anchor_x + 7, anchor_y + 25)
 
-                                        Else
                                         End If
-                                    Else
                                     End If
-                                Else
                                 End If
-                            Else
                             End If
                         Next jj
                         ' In perimeter layouts only edge anchors advance anch_no, so interior grid
                         ' positions get no number.
                         anch_no = anch_no + 1
                     ElseIf rowNo = 1 Or rowNo = NROW Then
-                        Dim tlx2 As Single = llx2y + (colNo - 1) * sx2y - dia2 / 2
-                        Dim tly2 As Single = lly2y - (rowNo - 1) * sy2y - (dia2 / 2)
+                        Dim anchor_x As Single = first_anchor_x + (colNo - 1) * spacing_x_scaled - anchor_dia / 2
+                        Dim anchor_y As Single = first_anchor_y - (rowNo - 1) * spacing_y_scaled - (anchor_dia / 2)
 
-                        g.FillEllipse(Brushes.LightGray, tlx2, tly2, dia2, dia2)
-                        g.DrawString(anch_no, regTBFont, Brushes.Gray, tlx2 + 10, tly2 + 10)
+                        g.FillEllipse(Brushes.LightGray, anchor_x, anchor_y, anchor_dia, anchor_dia)
+                        g.DrawString(anch_no, regTBFont, Brushes.Gray, anchor_x + 10, anchor_y + 10)
 
                         For jj = 1 To prntshearBO_y.Count - 1
                             If anchAllAnchors(anch_no).x = prntshearBO_y(jj).x Then
@@ -168,18 +154,14 @@ Partial Public Class Output
 
                                         If (y_sh_dir = "positive" And prntshearBO_y(jj).V_y > 0) Or
                                (y_sh_dir = "negative" And prntshearBO_y(jj).V_y < 0) Then
-                                            g.FillEllipse(Brushes.Black, tlx2, tly2, dia2, dia2)
-                                            g.DrawString(anch_no, regTBFont, Brushes.Black, tlx2 + 10, tly2 + 10)
-                                            If y_sh_dir = "positive" Then g.DrawLine(arrowPen, tlx2 + 7, tly2, tlx2 + 7, tly2 - 10)
-                                            If y_sh_dir = "negative" Then g.DrawLine(arrowPen, tlx2 + 7, tly2 + 15, tlx2 + 7, tly2 + 25)
+                                            g.FillEllipse(Brushes.Black, anchor_x, anchor_y, anchor_dia, anchor_dia)
+                                            g.DrawString(anch_no, regTBFont, Brushes.Black, anchor_x + 10, anchor_y + 10)
+                                            If y_sh_dir = "positive" Then g.DrawLine(arrowPen, anchor_x + 7, anchor_y, anchor_x + 7, anchor_y - 10)
+                                            If y_sh_dir = "negative" Then g.DrawLine(arrowPen, anchor_x + 7, anchor_y + 15, anchor_x + 7, anchor_y + 25)
 
-                                        Else
                                         End If
-                                    Else
                                     End If
-                                Else
                                 End If
-                            Else
                             End If
                         Next jj
                         anch_no = anch_no + 1
@@ -213,13 +195,9 @@ Partial Public Class Output
                                 ' Shear is printed with two decimals.
                                 g.DrawString(Format(prntshearBO_y(ii).V_y, "####0.00"), regTB2Font, blackBrush, dispLeftMarg + 95, dispYLOC)
                                 dispYLOC = dispYLOC + 20
-                            Else
                             End If
-                        Else
                         End If
-                    Else
                     End If
-                Else
                 End If
 
             Next ii
@@ -228,7 +206,7 @@ Partial Public Class Output
 
         ' Move dispYLOC past the bottom of the plate drawing when it is taller than the table, so
         ' that later output does not overlap it.
-        If dispYLOC < r2y + iy Then dispYLOC = r2y + iy
+        If dispYLOC < plate_top + height_model Then dispYLOC = plate_top + height_model
 
     End Sub
 
