@@ -85,8 +85,8 @@ Module ConcShNew
 
                 ' This start value makes the largest coordinate among the matched anchors the one
                 ' that is kept.
-                Dim xxx As Single = -1000
-                Dim xxy As Single = -1000
+                Dim topAnchorY As Single = -1000
+                Dim rightAnchorX As Single = -1000
 
                 If ifpos = 1 Or ifpos = 2 Then
                     Ncoli = 0
@@ -98,7 +98,7 @@ Module ConcShNew
                                 ' Ncoli.
                                 If anchAllAnchors(i).x = LbeL - PLCLEFT - PLX / 2 Then
                                     Ncoli += 1
-                                    If anchAllAnchors(i).y >= xxx Then xxx = anchAllAnchors(i).y
+                                    If anchAllAnchors(i).y >= topAnchorY Then topAnchorY = anchAllAnchors(i).y
                                 End If
                             End If
                         Next
@@ -110,7 +110,7 @@ Module ConcShNew
                             If anchAllAnchors(i).V_x < 0 Then
                                 If anchAllAnchors(i).x = PLCRIGHT + PLX / 2 - LbeR Then
                                     Ncoli += 1
-                                    If anchAllAnchors(i).y >= xxx Then xxx = anchAllAnchors(i).y
+                                    If anchAllAnchors(i).y >= topAnchorY Then topAnchorY = anchAllAnchors(i).y
                                 End If
                             End If
                         Next
@@ -118,9 +118,9 @@ Module ConcShNew
                     End If
 
                     If Ncoli = 1 Then LteX = 0 Else LteX = SY
-                    ' For example, PLY = 12, PLCTOP = 6 and xxx = 4 give LbeX = 6 + 6 - 4 = 8.
+                    ' For example, PLY = 12, PLCTOP = 6 and topAnchorY = 4 give LbeX = 6 + 6 - 4 = 8.
                     ' With PLCBOTTOM = 6, Ncoli = 2 and SY = 6, LteXi = 24 - 8 - 6 = 10.
-                    LbeX = PLY / 2 + PLCTOP - xxx
+                    LbeX = PLY / 2 + PLCTOP - topAnchorY
                     LteXi = PLY + PLCTOP + PLCBOTTOM - LbeX - (Ncoli - 1) * SY
 
                     rxx = 2 * lbe1i
@@ -187,7 +187,7 @@ Module ConcShNew
                             If anchAllAnchors(i).V_y >= 0 Then
                                 If anchAllAnchors(i).y = LbeB - PLCBOTTOM - PLY / 2 Then
                                     Nrowi += 1
-                                    If anchAllAnchors(i).x >= xxy Then xxy = anchAllAnchors(i).x
+                                    If anchAllAnchors(i).x >= rightAnchorX Then rightAnchorX = anchAllAnchors(i).x
                                 End If
                             End If
                         Next
@@ -197,7 +197,7 @@ Module ConcShNew
                             If anchAllAnchors(i).V_y < 0 Then
                                 If anchAllAnchors(i).y = PLCTOP + PLY / 2 - LbeT Then
                                     Nrowi += 1
-                                    If anchAllAnchors(i).x >= xxy Then xxy = anchAllAnchors(i).x
+                                    If anchAllAnchors(i).x >= rightAnchorX Then rightAnchorX = anchAllAnchors(i).x
                                 End If
                             End If
                         Next
@@ -205,7 +205,7 @@ Module ConcShNew
                     End If
 
                     If Nrowi = 1 Then LteY = 0 Else LteY = SX
-                    LbeY = PLX / 2 + PLCRIGHT - xxy
+                    LbeY = PLX / 2 + PLCRIGHT - rightAnchorX
                     LteYi = PLX + PLCLEFT + PLCRIGHT - LbeY - (Nrowi - 1) * SX
 
                     rxx = 2 * lbe1i

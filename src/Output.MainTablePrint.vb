@@ -3,35 +3,35 @@ Partial Public Class Output
     Inherits Form
 
     Sub prnt_main_table(ByRef g As Graphics)
-        Dim orjWIDTH As Single = 250
-        Dim orjHeight As Single = 250
-        Dim orjTotWidth As Single = 475
-        Dim orjTotHHeight As Single = YLOC + 25
+        Dim boxWidth As Single = 250
+        Dim boxHeight As Single = 250
+        Dim boxLeft As Single = 475
+        Dim boxTop As Single = YLOC + 25
         Dim RectPadding As Single = 15
         Dim XDIM As Single = PLX
         Dim YDIM As Single = PLY
         ' The plate is fitted into a 250 by 250 box with the smaller of the two scales, so it
         ' keeps its proportions. For a 20 by 10 plate, ScaleWidth is 12.5 and ScaleHeight is 25,
         ' so ResScale is 12.5 and the drawing is 250 by 125.
-        Dim ScaleWidth As Single = orjWIDTH / XDIM
-        Dim ScaleHeight As Single = orjHeight / YDIM
+        Dim ScaleWidth As Single = boxWidth / XDIM
+        Dim ScaleHeight As Single = boxHeight / YDIM
         Dim ResScale As Single
-        Dim ScaledTotWidth As Single
-        Dim ScaledTotHeight As Single
+        Dim plateLeft As Single
+        Dim plateTop As Single
         ' The drawing is centered along the axis that has room to spare. In the 20 by 10 case it
         ' moves down by (250 - 125) / 2 = 62.5.
         If ScaleWidth < ScaleHeight Then
             ResScale = ScaleWidth
-            ScaledTotWidth = orjTotWidth
-            ScaledTotHeight = orjTotHHeight + (orjHeight - ResScale * YDIM) / 2
+            plateLeft = boxLeft
+            plateTop = boxTop + (boxHeight - ResScale * YDIM) / 2
         ElseIf ScaleWidth > ScaleHeight Then
             ResScale = ScaleHeight
-            ScaledTotWidth = orjTotWidth + (orjWIDTH - ResScale * XDIM) / 2
-            ScaledTotHeight = orjTotHHeight
+            plateLeft = boxLeft + (boxWidth - ResScale * XDIM) / 2
+            plateTop = boxTop
         Else
             ResScale = ScaleWidth
-            ScaledTotWidth = orjTotWidth
-            ScaledTotHeight = orjTotHHeight
+            plateLeft = boxLeft
+            plateTop = boxTop
         End If
         Dim drwWidth As Single = XDIM * ResScale
         Dim SXS As Single = SX * ResScale
@@ -43,79 +43,79 @@ Partial Public Class Output
         Dim PLCBOTS As Single = PLCBOTTOM * ResScale
         ' StartX and StartY are the first anchor's position, measured from the plate's bottom-left
         ' corner. Screen y grows downward, so rows are stepped upward from the bottom edge.
-        Dim StartX As Single = ScaledTotWidth + (LbelS - PLCLEFTS)
-        Dim StartY As Single = ScaledTotHeight + drwHeight - (LBEBS - PLCBOTS)
+        Dim StartX As Single = plateLeft + (LbelS - PLCLEFTS)
+        Dim StartY As Single = plateTop + drwHeight - (LBEBS - PLCBOTS)
         arrowPen.EndCap = LineCap.ArrowAnchor
         arrowPen.CustomEndCap = arrowcap
-        g.DrawRectangle(TablePen2, ScaledTotWidth, ScaledTotHeight, drwWidth, drwHeight)
-        ' p1 to p4 are the bottom-left, bottom-right, top-right and top-left corners as drawn.
+        g.DrawRectangle(TablePen2, plateLeft, plateTop, drwWidth, drwHeight)
+        ' The plate's corners as drawn.
         ' Single values are rounded to whole pixels here.
-        Dim p1 As New Point(ScaledTotWidth, ScaledTotHeight + drwHeight)
-        Dim p2 As New Point(ScaledTotWidth + drwWidth, ScaledTotHeight + drwHeight)
-        Dim p3 As New Point(ScaledTotWidth + drwWidth, ScaledTotHeight)
-        Dim p4 As New Point(ScaledTotWidth, ScaledTotHeight)
-        ' p5 and p6 are the ends of the line NA_x1, NA_y1 to NA_x2, NA_y2, which are given from
+        Dim bottomLeft As New Point(plateLeft, plateTop + drwHeight)
+        Dim bottomRight As New Point(plateLeft + drwWidth, plateTop + drwHeight)
+        Dim topRight As New Point(plateLeft + drwWidth, plateTop)
+        Dim topLeft As New Point(plateLeft, plateTop)
+        ' naPoint1 and naPoint2 are the ends of the line NA_x1, NA_y1 to NA_x2, NA_y2, which are given from
         ' the plate center with y up. That is why y is negated.
-        Dim p5 As New Point(PlateCalculations.NA_x1 * ResScale + ScaledTotWidth + drwWidth / 2, -PlateCalculations.NA_y1 * ResScale + ScaledTotHeight + drwHeight / 2)
-        Dim p6 As New Point(PlateCalculations.NA_x2 * ResScale + ScaledTotWidth + drwWidth / 2, -PlateCalculations.NA_y2 * ResScale + ScaledTotHeight + drwHeight / 2)
+        Dim naPoint1 As New Point(PlateCalculations.NA_x1 * ResScale + plateLeft + drwWidth / 2, -PlateCalculations.NA_y1 * ResScale + plateTop + drwHeight / 2)
+        Dim naPoint2 As New Point(PlateCalculations.NA_x2 * ResScale + plateLeft + drwWidth / 2, -PlateCalculations.NA_y2 * ResScale + plateTop + drwHeight / 2)
         ' When all four signs agree, the plate is shaded in full if they are positive and left
-        ' blank otherwise. Every other case fills a polygon bounded by p5 and p6.
+        ' blank otherwise. Every other case fills a polygon bounded by naPoint1 and naPoint2.
         If Math.Sign(PlateCalculations.e_1) = Math.Sign(PlateCalculations.e_2) And Math.Sign(PlateCalculations.e_1) = Math.Sign(PlateCalculations.e_3) And Math.Sign(PlateCalculations.e_1) = Math.Sign(PlateCalculations.e_4) Then
             If Math.Sign(PlateCalculations.e_4) = 1 Then
-                g.FillRectangle(Brushes.LightGray, ScaledTotWidth, ScaledTotHeight, drwWidth, drwHeight)
+                g.FillRectangle(Brushes.LightGray, plateLeft, plateTop, drwWidth, drwHeight)
             End If
         ElseIf (Math.Sign(PlateCalculations.e_1) = Math.Sign(PlateCalculations.e_2) And Math.Sign(PlateCalculations.e_1) = Math.Sign(PlateCalculations.e_3)) Then
             If Math.Sign(PlateCalculations.e_4) = 1 Then
                 ' FillPolygon joins the points in array order, so each list must trace the outline
                 ' without crossing itself. Reordering the points can give a bow-tie shape.
-                Dim arrPoints() As Point = {p4, p5, p6}
+                Dim arrPoints() As Point = {topLeft, naPoint1, naPoint2}
                 g.FillPolygon(Brushes.LightGray, arrPoints)
             Else
-                Dim arrPoints() As Point = {p1, p2, p3, p5, p6}
+                Dim arrPoints() As Point = {bottomLeft, bottomRight, topRight, naPoint1, naPoint2}
                 g.FillPolygon(Brushes.LightGray, arrPoints)
             End If
         ElseIf (Math.Sign(PlateCalculations.e_1) = Math.Sign(PlateCalculations.e_2) And Math.Sign(PlateCalculations.e_1) = Math.Sign(PlateCalculations.e_4)) Then
             If Math.Sign(PlateCalculations.e_4) = 1 Then
-                Dim arrPoints() As Point = {p1, p2, p4, p5, p6}
+                Dim arrPoints() As Point = {bottomLeft, bottomRight, topLeft, naPoint1, naPoint2}
                 g.FillPolygon(Brushes.LightGray, arrPoints)
             Else
-                Dim arrPoints() As Point = {p3, p5, p6}
+                Dim arrPoints() As Point = {topRight, naPoint1, naPoint2}
                 g.FillPolygon(Brushes.LightGray, arrPoints)
             End If
         ElseIf (Math.Sign(PlateCalculations.e_1) = Math.Sign(PlateCalculations.e_4) And Math.Sign(PlateCalculations.e_1) = Math.Sign(PlateCalculations.e_3)) Then
             If Math.Sign(PlateCalculations.e_4) = 1 Then
-                Dim arrPoints() As Point = {p1, p3, p4, p5, p6}
+                Dim arrPoints() As Point = {bottomLeft, topRight, topLeft, naPoint1, naPoint2}
                 g.FillPolygon(Brushes.LightGray, arrPoints)
             Else
-                Dim arrPoints() As Point = {p2, p5, p6}
+                Dim arrPoints() As Point = {bottomRight, naPoint1, naPoint2}
                 g.FillPolygon(Brushes.LightGray, arrPoints)
             End If
         ElseIf Math.Sign(PlateCalculations.e_1) = Math.Sign(PlateCalculations.e_2) Then
             If Math.Sign(PlateCalculations.e_4) = 1 Then
-                Dim arrPoints() As Point = {p3, p4, p5, p6}
+                Dim arrPoints() As Point = {topRight, topLeft, naPoint1, naPoint2}
                 g.FillPolygon(Brushes.LightGray, arrPoints)
             Else
-                Dim arrPoints() As Point = {p1, p2, p6, p5}
+                Dim arrPoints() As Point = {bottomLeft, bottomRight, naPoint2, naPoint1}
                 g.FillPolygon(Brushes.LightGray, arrPoints)
             End If
         ElseIf Math.Sign(PlateCalculations.e_1) = Math.Sign(PlateCalculations.e_4) Then
             If Math.Sign(PlateCalculations.e_4) = 1 Then
-                Dim arrPoints() As Point = {p1, p4, p5, p6}
+                Dim arrPoints() As Point = {bottomLeft, topLeft, naPoint1, naPoint2}
                 g.FillPolygon(Brushes.LightGray, arrPoints)
             Else
-                Dim arrPoints() As Point = {p2, p3, p5, p6}
+                Dim arrPoints() As Point = {bottomRight, topRight, naPoint1, naPoint2}
                 g.FillPolygon(Brushes.LightGray, arrPoints)
             End If
         Else
             If Math.Sign(PlateCalculations.e_4) = 1 Then
-                Dim arrPoints() As Point = {p2, p3, p4, p5, p6}
+                Dim arrPoints() As Point = {bottomRight, topRight, topLeft, naPoint1, naPoint2}
                 g.FillPolygon(Brushes.LightGray, arrPoints)
             Else
-                Dim arrPoints() As Point = {p1, p5, p6}
+                Dim arrPoints() As Point = {bottomLeft, naPoint1, naPoint2}
                 g.FillPolygon(Brushes.LightGray, arrPoints)
             End If
         End If
-        Dim qounting As Integer = 1
+        Dim anchorNum As Integer = 1
         Dim x As Single
         Dim y As Single
         ' Anchors are numbered from the bottom row up and left to right within a row. The count
@@ -128,8 +128,8 @@ Partial Public Class Output
                     x = StartX + (i - 1) * SXS - RectPadding / 2
                     y = StartY - (j - 1) * SYS - RectPadding / 2
                     g.FillEllipse(Brushes.Black, x, y, RectPadding, RectPadding)
-                    g.DrawString(qounting, regTBFont, Brushes.Black, x + 10, y + 10)
-                    qounting = qounting + 1
+                    g.DrawString(anchorNum, regTBFont, Brushes.Black, x + 10, y + 10)
+                    anchorNum = anchorNum + 1
                 Next i
             Next j
         ElseIf arrtype = "Perimeter" Then
@@ -141,22 +141,22 @@ Partial Public Class Output
                         x = StartX + (i - 1) * SXS - RectPadding / 2
                         y = StartY - (j - 1) * SYS - RectPadding / 2
                         g.FillEllipse(Brushes.Black, x, y, RectPadding, RectPadding)
-                        g.DrawString(qounting, regTBFont, Brushes.Black, x + 10, y + 10)
-                        qounting = qounting + 1
+                        g.DrawString(anchorNum, regTBFont, Brushes.Black, x + 10, y + 10)
+                        anchorNum = anchorNum + 1
                     ElseIf j = 1 Or j = NROW Then
                         x = StartX + (i - 1) * SXS - RectPadding / 2
                         y = StartY - (j - 1) * SYS - RectPadding / 2
                         g.FillEllipse(Brushes.Black, x, y, RectPadding, RectPadding)
-                        g.DrawString(qounting, regTBFont, Brushes.Black, x + 10, y + 10)
-                        qounting = qounting + 1
+                        g.DrawString(anchorNum, regTBFont, Brushes.Black, x + 10, y + 10)
+                        anchorNum = anchorNum + 1
                     End If
                 Next i
             Next j
         End If
         ' The x and y axes are drawn through this point, with arrows one tenth of the drawing
         ' size.
-        Dim xNA As Single = PlateCalculations.final_anc_ex * ResScale + ScaledTotWidth + drwWidth / 2
-        Dim yNA As Single = -PlateCalculations.final_anc_ey * ResScale + ScaledTotHeight + drwHeight / 2
+        Dim xNA As Single = PlateCalculations.final_anc_ex * ResScale + plateLeft + drwWidth / 2
+        Dim yNA As Single = -PlateCalculations.final_anc_ey * ResScale + plateTop + drwHeight / 2
         Dim x11 As Single = xNA - 0.1 * drwWidth
         Dim y11 As Single = yNA
         Dim x12 As Single = xNA + 0.1 * drwWidth
@@ -221,7 +221,7 @@ Partial Public Class Output
 
         ' The table starts at the drawing's top YLOC and sits to its left. This moves YLOC below
         ' the plate when the table is shorter than the drawing.
-        If YLOC < drwHeight + ScaledTotHeight Then YLOC = drwHeight + ScaledTotHeight
+        If YLOC < drwHeight + plateTop Then YLOC = drwHeight + plateTop
     End Sub
 
 End Class

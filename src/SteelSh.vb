@@ -58,42 +58,42 @@ Module SteelSh
 
         Output.NewLine(2)
 
-        Dim xxxx1 As Integer, xxxx2, xxxx3, xxxx4, xxxx6, xxxx5 As Single, xxxx0 As Integer
+        Dim dirNo As Integer, ratioXpos, ratioXneg, ratioYpos, ratioYneg, share As Single, pass As Integer
         ' Two passes over the four directions. Pass 1 writes nothing and only stores, per
         ' direction, total shear divided by group strength. Pass 2 reports one direction per axis,
         ' picked from those ratios or from the load signs.
-        For xxxx0 = 1 To 2
-            For xxxx1 = 1 To 4
-                If xxxx1 = 1 Then dir = "xpos"
-                If xxxx1 = 2 Then dir = "xneg"
-                If xxxx1 = 3 Then dir = "ypos"
-                If xxxx1 = 4 Then dir = "yneg"
+        For pass = 1 To 2
+            For dirNo = 1 To 4
+                If dirNo = 1 Then dir = "xpos"
+                If dirNo = 2 Then dir = "xneg"
+                If dirNo = 3 Then dir = "ypos"
+                If dirNo = 4 Then dir = "yneg"
 
                 'Continue if there is no shear in the direction of interest
-                If xxxx0 = 1 Then
+                If pass = 1 Then
                     ' Skipping zero-total directions here keeps the share calculation below from
                     ' dividing by zero in pass 1. Pass 2 has no such guard of its own.
-                    If xxxx1 = 1 And Vxpos_tot = 0 Then Continue For
-                    If xxxx1 = 2 And Vxneg_tot = 0 Then Continue For
-                    If xxxx1 = 3 And Vypos_tot = 0 Then Continue For
-                    If xxxx1 = 4 And Vyneg_tot = 0 Then Continue For
+                    If dirNo = 1 And Vxpos_tot = 0 Then Continue For
+                    If dirNo = 2 And Vxneg_tot = 0 Then Continue For
+                    If dirNo = 3 And Vypos_tot = 0 Then Continue For
+                    If dirNo = 4 And Vyneg_tot = 0 Then Continue For
                 End If
-                If xxxx0 = 2 Then
+                If pass = 2 Then
                     If Muz <> 0 Then
                         ' With torsion, the x direction with the larger shear-to-strength ratio is
                         ' kept. On a tie xpos is reported and xneg skipped. A direction skipped in
                         ' pass 1 keeps a ratio of 0, so it loses to any nonzero ratio.
-                        If xxxx1 = 1 And xxxx2 < xxxx3 Then Continue For
-                        If xxxx1 = 2 And xxxx2 >= xxxx3 Then Continue For
-                        If xxxx1 = 3 And xxxx4 < xxxx6 Then Continue For
-                        If xxxx1 = 4 And xxxx4 >= xxxx6 Then Continue For
-                    ElseIf xxxx1 = 1 And Pux < 0 Then
+                        If dirNo = 1 And ratioXpos < ratioXneg Then Continue For
+                        If dirNo = 2 And ratioXpos >= ratioXneg Then Continue For
+                        If dirNo = 3 And ratioYpos < ratioYneg Then Continue For
+                        If dirNo = 4 And ratioYpos >= ratioYneg Then Continue For
+                    ElseIf dirNo = 1 And Pux < 0 Then
                         Continue For
-                    ElseIf xxxx1 = 2 And Pux >= 0 Then
+                    ElseIf dirNo = 2 And Pux >= 0 Then
                         Continue For
-                    ElseIf xxxx1 = 3 And Puy < 0 Then
+                    ElseIf dirNo = 3 And Puy < 0 Then
                         Continue For
-                    ElseIf xxxx1 = 4 And Puy >= 0 Then
+                    ElseIf dirNo = 4 And Puy >= 0 Then
                         Continue For
                     End If
                 End If
@@ -101,8 +101,8 @@ Module SteelSh
                 Dim Index As Integer = 1
                 Dim g As Integer = 0
                 Dim sumVn As Single = 0.0
-                If xxxx1 = 1 Or xxxx1 = 2 Then
-                    If xxxx1 = 1 Then
+                If dirNo = 1 Or dirNo = 2 Then
+                    If dirNo = 1 Then
                         ' The scan starts at 1, so entry 0 of anchAllAnchors never takes part. If
                         ' no anchor qualifies, Index stays 1 and sumVn stays 0.
                         For x As Integer = 1 To anchAllAnchors.Count - 1
@@ -116,10 +116,10 @@ Module SteelSh
                                 End If
                             End If
                         Next x
-                        ' xxxx5 is the share of the total carried by the governing anchor. For
+                        ' share is the share of the total carried by the governing anchor. For
                         ' example, 4 kips out of 10 gives 0.4, and a single-anchor strength of 8
                         ' kips becomes a group strength of 8/0.4 = 20 kips.
-                        xxxx5 = sumVn / Vxpos_tot
+                        share = sumVn / Vxpos_tot
                     Else
                         For x As Integer = 1 To anchAllAnchors.Count - 1
                             If anchAllAnchors(x).V_x < 0 Then
@@ -133,12 +133,12 @@ Module SteelSh
                                 End If
                             End If
                         Next x
-                        xxxx5 = sumVn / Vxneg_tot
+                        share = sumVn / Vxneg_tot
                     End If
-                    BvsX = PHIsv * PHIV * Ab * Fy / 1000 / xxxx5
+                    BvsX = PHIsv * PHIV * Ab * Fy / 1000 / share
                 End If
-                If xxxx1 = 3 Or xxxx1 = 4 Then
-                    If xxxx1 = 3 Then
+                If dirNo = 3 Or dirNo = 4 Then
+                    If dirNo = 3 Then
                         For x As Integer = 1 To anchAllAnchors.Count - 1
                             If anchAllAnchors(x).V_y >= 0 Then
                                 g = g + 1
@@ -148,7 +148,7 @@ Module SteelSh
                                 End If
                             End If
                         Next x
-                        xxxx5 = sumVn / Vypos_tot
+                        share = sumVn / Vypos_tot
                     Else
                         For x As Integer = 1 To anchAllAnchors.Count - 1
                             If anchAllAnchors(x).V_y < 0 Then
@@ -159,21 +159,21 @@ Module SteelSh
                                 End If
                             End If
                         Next x
-                        xxxx5 = sumVn / Vyneg_tot
+                        share = sumVn / Vyneg_tot
                     End If
-                    BvsY = PHIsv * PHIV * Ab * Fy / 1000 / xxxx5
+                    BvsY = PHIsv * PHIV * Ab * Fy / 1000 / share
                 End If
 
-                If xxxx0 = 1 Then
+                If pass = 1 Then
                     ' Abs keeps the ratio positive when the negative-direction totals and
                     ' strengths carry a sign.
-                    If xxxx1 = 1 And BvsX <> 0 Then xxxx2 = Math.Abs(Vxpos_tot / BvsX)
-                    If xxxx1 = 2 And BvsX <> 0 Then xxxx3 = Math.Abs(Vxneg_tot / BvsX)
-                    If xxxx1 = 3 And BvsY <> 0 Then xxxx4 = Math.Abs(Vypos_tot / BvsY)
-                    If xxxx1 = 4 And BvsY <> 0 Then xxxx6 = Math.Abs(Vyneg_tot / BvsY)
+                    If dirNo = 1 And BvsX <> 0 Then ratioXpos = Math.Abs(Vxpos_tot / BvsX)
+                    If dirNo = 2 And BvsX <> 0 Then ratioXneg = Math.Abs(Vxneg_tot / BvsX)
+                    If dirNo = 3 And BvsY <> 0 Then ratioYpos = Math.Abs(Vypos_tot / BvsY)
+                    If dirNo = 4 And BvsY <> 0 Then ratioYneg = Math.Abs(Vyneg_tot / BvsY)
                 End If
-                If xxxx0 = 2 Then
-                    If xxxx1 = 1 Or xxxx1 = 2 Then
+                If pass = 2 Then
+                    If dirNo = 1 Or dirNo = 2 Then
                         Output.CheckLine(2) : Output.reg("Shear in X-Direction")
                         If ifshearx = False And ifsheary = True Then
                             Output.NewLine(1) : Output.reg("------------------------------------------------")
@@ -190,10 +190,10 @@ Module SteelSh
                         Output.reg("(" & x_sh_dir & " direction)")
                         Output.NewLine(1) : Output.reg("------------------------------------------------")
                         Output.NewLine(1) : Output.reg("Based on the most heavily loaded anchor:")
-                        Output.NewLine(1) : Output.reg("Anchor No. " & Index & " carries " & Format(Math.Abs(sumVn), "##########0.00") & " kips which is equal to " & Format(xxxx5 * 100, "##0.00") & "% of the total shear load.")
+                        Output.NewLine(1) : Output.reg("Anchor No. " & Index & " carries " & Format(Math.Abs(sumVn), "##########0.00") & " kips which is equal to " & Format(share * 100, "##0.00") & "% of the total shear load.")
                         ' BvsX times the share gives back the single-anchor strength, so the line
                         ' shows it divided by the share.
-                        Output.NewLine(1) : Output.reg("Design strength of the whole group = " & Format(BvsX * xxxx5, "##########0.00") & "/" & Format(xxxx5, "##0.00") & " = " & Format(BvsX, "###########0.00") & " kips")
+                        Output.NewLine(1) : Output.reg("Design strength of the whole group = " & Format(BvsX * share, "##########0.00") & "/" & Format(share, "##0.00") & " = " & Format(BvsX, "###########0.00") & " kips")
                         Output.NewLine(2) : Output.simp_reg("Design strength for shear in X-Direction: ")
                         Output.simp_NewLine(1) : Output.simp_reg("Based on the shear in the most heavily loaded anchor, design strength of the whole group = " & Format(BvsX, "###########0.00") & " kips")
                         Output.simp_NewLine(1)
@@ -220,15 +220,15 @@ Module SteelSh
                         Output.reg("(" & y_sh_dir & " direction)")
                         Output.NewLine(1) : Output.reg("------------------------------------------------")
                         Output.NewLine(1) : Output.reg("Based on the most heavily loaded anchor:")
-                        Output.NewLine(1) : Output.reg("Anchor No. " & Index & " carries " & Format(Math.Abs(sumVn), "##########0.00") & " kips which is equal to " & Format(xxxx5 * 100, "##0.00") & "% of the total shear load.")
-                        Output.NewLine(1) : Output.reg("Design strength of the whole group = " & Format(BvsY * xxxx5, "##########0.00") & "/" & Format(xxxx5, "##0.00") & " = " & Format(BvsY, "###########0.00") & " kips")
+                        Output.NewLine(1) : Output.reg("Anchor No. " & Index & " carries " & Format(Math.Abs(sumVn), "##########0.00") & " kips which is equal to " & Format(share * 100, "##0.00") & "% of the total shear load.")
+                        Output.NewLine(1) : Output.reg("Design strength of the whole group = " & Format(BvsY * share, "##########0.00") & "/" & Format(share, "##0.00") & " = " & Format(BvsY, "###########0.00") & " kips")
                         Output.NewLine(2) : Output.simp_reg("Design strength for shear in Y-Direction: ")
                         Output.simp_NewLine(1) : Output.simp_reg("Based on the shear in the most heavily loaded anchor, design strength of the whole group = " & Format(BvsY, "###########0.00") & " kips")
                         Output.simp_NewLine(2)
                         If Math.Abs(BvsY) <= gov_ShY_force Then gov_ShY_force = Math.Abs(BvsY) : gov_ShY_mode = "Steel Strength" : gov_ShY_dir = y_sh_dir
                     End If
                 End If
-            Next xxxx1
-        Next xxxx0
+            Next dirNo
+        Next pass
     End Sub
 End Module
