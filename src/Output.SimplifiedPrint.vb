@@ -54,9 +54,9 @@ Partial Public Class Output
         simp_FooterPrint(e.Graphics, simp_firstprntpage)
         ' simp_linetag1 and simp_linetag2 hold, per page, the first and last row of simp_forprint
         ' on that page, and the loop covers both ends.
-        Dim intiline = simp_linetag1(simp_firstprntpage)
+        Dim FirstLine = simp_linetag1(simp_firstprntpage)
         Dim FinalLine = simp_linetag2(simp_firstprntpage)
-        For line_ctr = intiline To FinalLine
+        For line_ctr = FirstLine To FinalLine
             ' Column 0 is a style tag, column 1 the main text and column 2 the subscript or
             ' superscript. A row with an unknown tag draws nothing and leaves the cursor where it
             ' was.
