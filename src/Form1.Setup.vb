@@ -11,7 +11,7 @@ Partial Public Class Form1
     Dim appPath As String = Path.GetDirectoryName(Application.ExecutablePath)
 
     Dim ANC_LABLE As Integer = 1
-    ' Font for behim pic for drawings
+    ' Fonts for the plan drawing
     Dim textfont As New Font("Microsoft Sans Serif", 10)
     Dim textfont2 As New Font("Microsoft Sans Serif", 8)
     Dim textfont3 As New Font("Microsoft Sans Serif", 11)
