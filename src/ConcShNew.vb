@@ -118,7 +118,8 @@ Module ConcShNew
                     End If
 
                     If Ncoli = 1 Then LteX = 0 Else LteX = SY
-                    ' For example, PLY = 12, PLCTOP = 6 and topAnchorY = 4 give LbeX = 6 + 6 - 4 = 8.
+                    ' For example, PLY = 12, PLCTOP = 6 and topAnchorY = 4 give
+                    ' LbeX = 6 + 6 - 4 = 8.
                     ' With PLCBOTTOM = 6, Ncoli = 2 and SY = 6, LteXi = 24 - 8 - 6 = 10.
                     LbeX = PLY / 2 + PLCTOP - topAnchorY
                     LteXi = PLY + PLCTOP + PLCBOTTOM - LbeX - (Ncoli - 1) * SY

@@ -3,8 +3,8 @@ Partial Class Output
 
     ''' <summary>
     ''' Draws the plate plan on the right and the anchor-force table on the left. Both start at the
-    ''' current SharedValues.dispYLOC, which is then advanced past whichever of the two ends lower, so
-    ''' later output follows both.
+    ''' current SharedValues.dispYLOC, which is then advanced past whichever of the two ends lower,
+    ''' so later output follows both.
     ''' </summary>
     Public Sub main_table(ByRef g As Graphics)
         Dim boxWidth As Single = 250

@@ -54,8 +54,8 @@ Partial Public Class Output
         Dim bottomRight As New Point(plateLeft + drwWidth, plateTop + drwHeight)
         Dim topRight As New Point(plateLeft + drwWidth, plateTop)
         Dim topLeft As New Point(plateLeft, plateTop)
-        ' naPoint1 and naPoint2 are the ends of the line NA_x1, NA_y1 to NA_x2, NA_y2, which are given from
-        ' the plate center with y up. That is why y is negated.
+        ' naPoint1 and naPoint2 are the ends of the line NA_x1, NA_y1 to NA_x2, NA_y2, which are
+        ' given from the plate center with y up. That is why y is negated.
         Dim naPoint1 As New Point(PlateCalculations.NA_x1 * ResScale + plateLeft + drwWidth / 2, -PlateCalculations.NA_y1 * ResScale + plateTop + drwHeight / 2)
         Dim naPoint2 As New Point(PlateCalculations.NA_x2 * ResScale + plateLeft + drwWidth / 2, -PlateCalculations.NA_y2 * ResScale + plateTop + drwHeight / 2)
         ' When all four signs agree, the plate is shaded in full if they are positive and left

@@ -27,7 +27,8 @@ Partial Public Class Output
             scale = scaleX
             plate_left = image_model_left
             ' The width fills the box, so the plate is centred vertically. For example, PLX = 20
-            ' and PLY = 10 give a scale of 10, a 200 by 100 plate, and plate_top = image_model_top + 50.
+            ' and PLY = 10 give a scale of 10, a 200 by 100 plate, and
+            ' plate_top = image_model_top + 50.
             plate_top = image_model_top + (image_model_height - (scale * PLY)) / 2
         ElseIf scaleX > scaleY Then
             scale = scaleY
@@ -51,7 +52,8 @@ Partial Public Class Output
         plate_edge_bottom_scaled = PLCBOTTOM * scale
 
         ' This is the screen position of anchor 1. Y is measured up from the plate's bottom edge
-        ' (plate_top + height_model) because screen Y grows downward, so later rows are drawn above it.
+        ' (plate_top + height_model) because screen Y grows downward, so later rows are drawn
+        ' above it.
         first_anchor_x = plate_left + (edge_left_scaled - plate_edge_left_scaled)
         first_anchor_y = plate_top + height_model - (edge_bottom_scaled - plate_edge_bottom_scaled)
 
